@@ -1,0 +1,5 @@
+''' <summary>
+''' Has no members; inside GarroVan an unqualified JavaScriptSerializer refers to this class.
+''' </summary>
+Friend Class JavaScriptSerializer
+End Class
