@@ -26,8 +26,12 @@ Public Class Respaldo
     Sub New()
         rm = New System.Resources.ResourceManager("GarroVan.textos", a)
 
-        Desencriptar("8Arem8P04SNAGRrPqdUOeg==")
-        UrlServicio = Desencriptar("PhBFMXDF9uaT69OJxxKVkWohhkOL4U/IQUKQ7ghBEAZ4mvSIDJz78kqKPOSjOf5UeZSxq+gNxCI=")
+        If My.Settings.UrlServicio <> "" Then
+            UrlServicio = My.Settings.UrlServicio
+        Else
+            Desencriptar("8Arem8P04SNAGRrPqdUOeg==")
+            UrlServicio = Desencriptar("PhBFMXDF9uaT69OJxxKVkWohhkOL4U/IQUKQ7ghBEAZ4mvSIDJz78kqKPOSjOf5UeZSxq+gNxCI=")
+        End If
 
         CrearServicio()
     End Sub

@@ -511,6 +511,18 @@ Namespace My
                 Me("TamTotal") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property UrlServicio() As String
+            Get
+                Return CType(Me("UrlServicio"),String)
+            End Get
+            Set
+                Me("UrlServicio") = value
+            End Set
+        End Property
     End Class
 End Namespace
 

@@ -33,6 +33,46 @@ Namespace RefActualizar
     End Class
     
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="ArchivoBusqueda", WrapperNamespace:="http://tempuri.org/", IsWrapped:=true)>  _
+    Partial  Public Class ArchivoBusqueda
+        
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public Nombre As String
+        
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public Version As String
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="ArchivoDescarga", WrapperNamespace:="http://tempuri.org/", IsWrapped:=true)>  _
+    Partial  Public Class ArchivoDescarga
+        
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public [Error] As String
+        
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public Nombre As String
+        
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public Version As String
+        
+        <System.ServiceModel.MessageBodyMemberAttribute(Namespace:="http://tempuri.org/", Order:=0)>  _
+        Public Archivo As System.IO.Stream
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")>  _
     Partial Public Class ServicioActualizarClient
         Inherits System.ServiceModel.ClientBase(Of IServicioActualizar)
