@@ -6,8 +6,6 @@ Imports GarroVan
 ''' </summary>
 Friend Module Entorno
 
-    Public Const PuertoServicio As Integer = 18523
-
     Public ReadOnly Property Ajustes As GarroVan.My.MySettings
         Get
             Return GarroVan.My.MySettings.Default
@@ -16,7 +14,7 @@ Friend Module Entorno
 
     Public Function Preparar() As String
         Ajustes.Reset()
-        Ajustes.UrlServicio = "net.tcp://127.0.0.1:" & PuertoServicio & "/SrvGarroVan"
+        Ajustes.UrlServicio = ServicioPrueba.Url
         Dim carpeta = Path.Combine(Path.GetTempPath(), "garrovan-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(carpeta)
         Ajustes.RutaRespaldo = carpeta
@@ -45,6 +43,62 @@ Friend Module ServidorPrueba
     Public Sub CrearBase(ByVal nombre As String, ByVal contenido As String)
         Cadena()
         File.WriteAllText(Path.Combine(Carpeta, nombre & ".mdf"), contenido)
+    End Sub
+
+End Module
+
+''' <summary>
+''' One backup service stand-in for all the tests, hosted here on a free loopback port. The account
+''' "prueba" owns contracts 7 and 8, "moroso" contract 9; "prueba" is set paid by the tests that
+''' need it, "moroso" never is.
+''' </summary>
+Friend Module ServicioPrueba
+
+    Public ReadOnly Carpeta As String = Path.Combine(Path.GetTempPath(), "garrovan-qs-" & Guid.NewGuid().ToString("N"))
+    Private direccion As String
+
+    Public ReadOnly Property Url As String
+        Get
+            If direccion Is Nothing Then
+                Directory.CreateDirectory(Carpeta)
+                File.WriteAllText(Path.Combine(Carpeta, "datos.xml"),
+                    "<Datos><Cuenta Usuario='prueba' Password='clave' Email='prueba@example.com' />" &
+                    "<Cuenta Usuario='moroso' Password='clave' Email='moroso@example.com' />" &
+                    "<Contrato IDPlanContratado='7' Usuario='prueba' Descripcion='Chico' Plan='Chico' MacID='' />" &
+                    "<Contrato IDPlanContratado='8' Usuario='prueba' Descripcion='Grande' Plan='Grande' MacID='otra' />" &
+                    "<Contrato IDPlanContratado='9' Usuario='moroso' Descripcion='Chico' Plan='Chico' MacID='' />" &
+                    "<Plan Nombre='Grande' LimiteMB='100' /><Plan Nombre='Chico' LimiteMB='2' /></Datos>")
+                Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+                l.Start()
+                Dim puerto = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+                l.Stop()
+                ServicioQS.Servicio.Iniciar(puerto, Carpeta)
+                direccion = "net.tcp://127.0.0.1:" & puerto & "/SrvGarroVan"
+            End If
+            Return direccion
+        End Get
+    End Property
+
+    Public Function Guardado(ByVal contrato As Integer, ByVal base As String, ByVal nombre As String) As String
+        Return Path.Combine(Carpeta, "archivos", contrato.ToString(), base, nombre)
+    End Function
+
+    ''' <summary>
+    ''' Runs a call of the program that ends with a message box, and closes the box.
+    ''' </summary>
+    Public Sub CerrandoMensajes(ByVal accion As Action)
+        Dim antes = Application.OpenForms.Cast(Of Form).ToList()
+        Dim hilo As New Threading.Thread(Sub() accion())
+        hilo.IsBackground = True
+        hilo.Start()
+        Dim limite = DateTime.Now.AddSeconds(60)
+        While hilo.IsAlive AndAlso DateTime.Now < limite
+            For Each caja In Application.OpenForms.Cast(Of Form).Except(antes).ToList()
+                caja.BeginInvoke(New Action(AddressOf caja.Close))
+            Next
+            Threading.Thread.Sleep(100)
+        End While
+        Assert.False(hilo.IsAlive)
     End Sub
 
 End Module

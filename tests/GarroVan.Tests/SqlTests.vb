@@ -76,7 +76,7 @@ Public Class SqlTests
         conexion.ChkListaBD.SelectedIndex = indice
         Assert.Contains("<NombreBd>ventas</NombreBd>", Ajustes.ListaBD)
         Assert.Equal("1.5", Ajustes.TamTotal)
-        Assert.StartsWith("Paquete sugerido", f.TxtMensaje.Text)
+        Assert.Equal("Paquete sugerido Chico", f.TxtMensaje.Text)
         f.Dispose()
     End Sub
 
