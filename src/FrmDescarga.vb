@@ -180,7 +180,7 @@ Public Class FrmDescarga
             ' "C:\Resp\ventas.zip". The name must have at least four characters.
             Dim rutaDestinoTemp As String = Path.GetDirectoryName(rutaSeleccionada) & "\" & Mid(Path.GetFileNameWithoutExtension(rutaSeleccionada), 1, Path.GetFileNameWithoutExtension(rutaSeleccionada).Length - 4) & ".zip"
             Try
-                Utilerias.EncriptarBak(Utilerias.Desencriptar("ir9ajuO4oA2CGGNLmXO9aw=="), rutaSeleccionada, rutaDestinoTemp, False)
+                Utilerias.EncriptarBak("ir9ajuO4oA2CGGNLmXO9aw==", rutaSeleccionada, rutaDestinoTemp, False)
                 ' Success shows mensaje6; failure shows mensaje7 followed by the exception text.
                 MsgBox(rm.GetString("mensaje6"))
             Catch ex As Exception

@@ -217,7 +217,7 @@ Public Class FrmPrincipal
                             NombrerespEncriptado = System.IO.Path.GetDirectoryName(RespaldoIns.NombreRespaldo) & "\" & IO.Path.GetFileNameWithoutExtension(RespaldoIns.NombreRespaldo) + ".zip.des"
 
                             'encriptar
-                            Utilerias.EncriptarBak(Utilerias.Desencriptar(ClaveEncripta), NombreRespZIP, NombrerespEncriptado, True)
+                            Utilerias.EncriptarBak(ClaveEncripta, NombreRespZIP, NombrerespEncriptado, True)
 
                             'eliminar respaldo original
                             If System.IO.File.Exists(RespaldoIns.NombreRespaldo) Then

@@ -22,7 +22,7 @@ Module Utilerias
         Try
             Dim zip As New Chilkat.Zip()
             Dim success As Boolean
-            success = zip.UnlockComponent(Utilerias.Desencriptar(Utilerias.clave))
+            success = zip.UnlockComponent(Utilerias.clave)
             success = zip.NewZip(System.IO.Path.ChangeExtension(ruta, "zip"))
             If (success <> True) Then
                 MsgBox("Error no se comprimio el archivo", , "Error")
@@ -388,7 +388,7 @@ Module Utilerias
             tipo = Mid(NamArch, NamArch.Length)
         ElseIf ext = ".des" Then
             nuevoarchivo = System.IO.Path.GetDirectoryName(archivo) & "\" & Mid(System.IO.Path.GetFileNameWithoutExtension(archivo), 1, System.IO.Path.GetFileNameWithoutExtension(archivo).Length - 4) & ".zip"
-            EncriptarBak(Desencriptar(ClaveEncripta), archivo, nuevoarchivo, False)
+            EncriptarBak(ClaveEncripta, archivo, nuevoarchivo, False)
 
             System.IO.File.Delete(archivo)
 
@@ -422,7 +422,7 @@ Module Utilerias
         Dim DiaActual As DayOfWeek = DateTime.Today.DayOfWeek
         Dim hora As String
         Dim rand As New Random()
-        hora = rand.Next(9, 19).ToString & ":" & rand.Next(1, 59).ToString
+        hora = rand.Next(9, 19).ToString("00") & ":" & rand.Next(1, 59).ToString("00")
 
         My.Settings.HLunes = hora
         My.Settings.HMartes = hora

@@ -22,7 +22,9 @@ Namespace Chilkat
             Return True
         End Function
 
+        ' The component takes Windows paths; the folder separators are this machine's here.
         Public Function AppendFiles(ByVal patron As String, ByVal recursivo As Boolean) As Boolean
+            patron = patron.Replace("\"c, Path.DirectorySeparatorChar)
             Dim carpeta As String = Path.GetDirectoryName(patron)
             Dim opcion As SearchOption = If(recursivo, SearchOption.AllDirectories, SearchOption.TopDirectoryOnly)
             archivos.AddRange(Directory.GetFiles(carpeta, Path.GetFileName(patron), opcion))

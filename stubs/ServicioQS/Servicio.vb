@@ -101,6 +101,11 @@ Public Class Servicio
         Return t
     End Function
 
+    ' The last part of a name that the program may send as a Windows path.
+    Private Shared Function NombreWindows(ByVal nombre As String) As String
+        Return nombre.Substring(nombre.LastIndexOfAny({"\"c, "/"c}) + 1)
+    End Function
+
     Private Shared Function CarpetaContrato(ByVal idContrato As String) As String
         Return Path.Combine(carpeta, "archivos", CInt(idContrato).ToString(CultureInfo.InvariantCulture))
     End Function
@@ -183,8 +188,8 @@ Public Class Servicio
             Return New Respuesta(1, 0, "El contrato no es de esta cuenta")
         End If
         usuarioSesion = request.Usuario
-        Dim nombre As String = Path.GetFileName(request.Nombre)
-        Dim base As String = Path.GetFileName(request.NomBD)
+        Dim nombre As String = NombreWindows(request.Nombre)
+        Dim base As String = NombreWindows(request.NomBD)
         Dim carpetaBase = Path.Combine(CarpetaContrato(request.IDContrato), base)
         Directory.CreateDirectory(carpetaBase)
         rutaFinal = Path.Combine(carpetaBase, nombre)
@@ -239,7 +244,7 @@ Public Class Servicio
 
     Public Function Descargar(ByVal request As Peticion) As ArchivoRemoto Implements ISrvGarroVan.Descargar
         For Each c In Contratos(Leer(), request.Usuario)
-            Dim ruta = Path.Combine(CarpetaContrato(c.@IDPlanContratado), Path.GetFileName(request.NomBD), Path.GetFileName(request.Nombre))
+            Dim ruta = Path.Combine(CarpetaContrato(c.@IDPlanContratado), NombreWindows(request.NomBD), NombreWindows(request.Nombre))
             If File.Exists(ruta) Then
                 Return New ArchivoRemoto With {.Nombre = Path.GetFileName(ruta), .NomBD = request.NomBD, .Archivo = New MemoryStream(File.ReadAllBytes(ruta))}
             End If

@@ -306,11 +306,9 @@ Public Class ServidorTds
             ElseIf texto.StartsWith("backup database ") Then
                 Dim nombre As String = Parametro(parametros, "@NomBD")
                 If Not File.Exists(ArchivoBd(nombre)) Then Throw New ErrorSql(911, "Database '" & nombre & "' does not exist. Make sure that the name is entered correctly.")
-                File.Copy(ArchivoBd(nombre), RutaLocal(Parametro(parametros, "@Ruta")), True)
+                Copiar(ArchivoBd(nombre), Parametro(parametros, "@Ruta"), True)
             ElseIf texto.StartsWith("restore database ") Then
-                Dim ruta As String = RutaLocal(Parametro(parametros, "@Ruta"))
-                If Not File.Exists(ruta) Then Throw New ErrorSql(3201, "Cannot open backup device '" & Parametro(parametros, "@Ruta") & "'. Operating system error 2(The system cannot find the file specified.).")
-                File.Copy(ruta, ArchivoBd(Parametro(parametros, "@NomBD")), True)
+                Copiar(ArchivoBd(Parametro(parametros, "@NomBD")), Parametro(parametros, "@Ruta"), False)
             ElseIf texto.Contains("kill ") AndAlso texto.Contains("master..sysprocesses") Then
                 filas = 0
             Else
@@ -340,10 +338,16 @@ Public Class ServidorTds
         Return Path.Combine(carpeta, nombre & ".mdf")
     End Function
 
-    ' The program writes Windows paths; the folder separators are this machine's here.
-    Private Shared Function RutaLocal(ByVal ruta As String) As String
-        Return ruta.Replace("\"c, Path.DirectorySeparatorChar)
-    End Function
+    ' BACKUP copies the database to the device, RESTORE the device to the database. The program
+    ' writes Windows paths; the folder separators are this machine's here.
+    Private Shared Sub Copiar(ByVal baseDatos As String, ByVal dispositivo As String, ByVal haciaDispositivo As Boolean)
+        Dim ruta As String = dispositivo.Replace("\"c, Path.DirectorySeparatorChar)
+        Try
+            If haciaDispositivo Then File.Copy(baseDatos, ruta, True) Else File.Copy(ruta, baseDatos, True)
+        Catch ex As Exception When TypeOf ex Is IOException OrElse TypeOf ex Is UnauthorizedAccessException
+            Throw New ErrorSql(3201, "Cannot open backup device '" & dispositivo & "'. Operating system error: " & ex.Message)
+        End Try
+    End Sub
 
     Private Class ErrorSql
         Inherits Exception

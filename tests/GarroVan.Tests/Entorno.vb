@@ -13,6 +13,7 @@ Friend Module Entorno
     End Property
 
     Public Function Preparar() As String
+        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("es")
         Ajustes.Reset()
         Ajustes.UrlServicio = ServicioPrueba.Url
         Dim carpeta = Path.Combine(Path.GetTempPath(), "garrovan-" & Guid.NewGuid().ToString("N"))
@@ -20,6 +21,23 @@ Friend Module Entorno
         Ajustes.RutaRespaldo = carpeta
         File.Delete(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Pendientes.xml"))
         Return carpeta
+    End Function
+
+    ''' <summary>
+    ''' Starts the main window as the program does, lets the pending-upload check that the start
+    ''' begins end on this thread, and stops the timers.
+    ''' </summary>
+    Public Function Iniciar() As FrmPrincipal
+        Dim f As New FrmPrincipal
+        f.Show()
+        Dim limite = DateTime.Now.AddSeconds(20)
+        Do
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop While f.RespaldoIns.Subiendo AndAlso DateTime.Now < limite
+        f.TimerPendientes.Enabled = False
+        f.TimerRespaldar.Enabled = False
+        Return f
     End Function
 
 End Module

@@ -67,17 +67,15 @@ Public Class SqlTests
 
     <Fact>
     Public Sub MarcarBasesLasGuardaConSuTamano()
-        Dim f As New FrmPrincipal
-        f.Show()
-        Application.DoEvents()
-        Dim conexion = DirectCast(f.PanelContenido.Controls(0), FrmConexion)
+        Dim f As New FrmPrincipal With {.RespaldoIns = New Respaldo}
+        Dim conexion As New FrmConexion With {.FormPrincipal = f}
+        conexion.Show()
         Dim indice = conexion.ChkListaBD.Items.IndexOf("ventas")
         conexion.ChkListaBD.SetItemChecked(indice, True)
         conexion.ChkListaBD.SelectedIndex = indice
         Assert.Contains("<NombreBd>ventas</NombreBd>", Ajustes.ListaBD)
         Assert.Equal("1.5", Ajustes.TamTotal)
         Assert.Equal("Paquete sugerido Chico", f.TxtMensaje.Text)
-        f.Dispose()
     End Sub
 
 End Class
