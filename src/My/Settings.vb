@@ -14,6 +14,15 @@ Namespace My
             End If
         End Sub
 
+        ' Mono's settings provider saves the settings that still hold their default as empty values,
+        ' so each one is set to itself before a save and keeps its value.
+        Protected Overrides Sub OnSettingsSaving(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+            For Each propiedad As SettingsProperty In Me.Properties
+                Me(propiedad.Name) = Me(propiedad.Name)
+            Next
+            MyBase.OnSettingsSaving(sender, e)
+        End Sub
+
     End Class
 
 End Namespace

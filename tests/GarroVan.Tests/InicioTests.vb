@@ -30,6 +30,16 @@ Public Class InicioTests
         Assert.Equal("es", GarroVan.My.MySettings.Default.Idioma)
     End Sub
 
+    <Fact>
+    Public Sub LosAjustesGuardadosConservanSusValores()
+        Ajustes.Idioma = "en"
+        Ajustes.Save()
+        Ajustes.Reload()
+        Assert.Equal("en", Ajustes.Idioma)
+        Assert.Equal("100", Ajustes.Kpbs)
+        Assert.Equal(0, Ajustes.IDContrato)
+    End Sub
+
     Private Shared Sub Elegir(ByVal f As FrmPrincipal, ByVal indice As Integer)
         f.ComboLng.SelectedIndex = indice
         GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.ComboLng, {EventArgs.Empty})
