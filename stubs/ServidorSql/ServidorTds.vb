@@ -94,11 +94,9 @@ Public Class ServidorTds
                             Enviar(s, Prelogin())
                         Case &H10
                             Dim respuesta As New Respuesta
-                            If Not Login(datos, respuesta) Then
-                                Enviar(s, respuesta.Bytes)
-                                Exit Do
-                            End If
+                            Dim aceptado As Boolean = Login(datos, respuesta)
                             Enviar(s, respuesta.Bytes)
+                            If Not aceptado Then Exit Do
                         Case &H1
                             Dim pos As Integer = BitConverter.ToInt32(datos, 0)
                             Enviar(s, Ejecutar(Encoding.Unicode.GetString(datos, pos, datos.Length - pos), New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase), False))
@@ -276,16 +274,6 @@ Public Class ServidorTds
                     pos += largo
                 End If
                 Return If(tipo = &HE7 OrElse tipo = &HEF, Encoding.Unicode, Encoding.GetEncoding(1252)).GetString(bytes.ToArray())
-            Case &H26
-                pos += 1
-                Dim largo As Integer = datos(pos)
-                pos += 1
-                Dim numero As Long = 0
-                For i As Integer = largo - 1 To 0 Step -1
-                    numero = numero * 256 + datos(pos + i)
-                Next
-                pos += largo
-                Return If(largo = 0, Nothing, numero.ToString(CultureInfo.InvariantCulture))
             Case Else
                 Throw New NotSupportedException("Parameter type " & tipo & " is not supported.")
         End Select
