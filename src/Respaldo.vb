@@ -686,6 +686,7 @@ Public Class Respaldo
         wcfB.MaxBufferSize = MAX_PAQUETE
         wcfB.MaxConnections = 10
         wcfB.MaxReceivedMessageSize = 10485760
+        wcfB.ReaderQuotas = Xml.XmlDictionaryReaderQuotas.Max
         wcfB.PortSharingEnabled = False
         wcfB.TransactionFlow = False
         wcfB.Security.Mode = SecurityMode.None

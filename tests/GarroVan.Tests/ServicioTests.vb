@@ -107,10 +107,12 @@ Public Class ServicioTests
         Ajustes.PassQS = "clave"
         Ajustes.IDContrato = 8
         Ajustes.CadenaConexion = ServidorPrueba.Cadena()
+        Dim contenido(250000) As Byte
+        Call New Random(2).NextBytes(contenido)
         For Each nombre In {"nomina-1-F.bak", "nomina-2-D.bak"}
             Dim guardado = ServicioPrueba.Guardado(8, "nomina", nombre)
             Directory.CreateDirectory(Path.GetDirectoryName(guardado))
-            File.WriteAllText(guardado, nombre)
+            File.WriteAllBytes(guardado, contenido)
             File.AppendAllText(Path.Combine(ServicioPrueba.Carpeta, "archivos", "8", "lista.txt"), "nomina" & vbTab & nombre & vbLf)
         Next
         Dim f As New FrmDescarga With {.FormPrincipal = New FrmPrincipal With {.RespaldoIns = New Respaldo}}
@@ -120,7 +122,7 @@ Public Class ServicioTests
         Assert.Equal({"nomina-1-F.bak", "nomina-2-D.bak"}, f.TreeListaDescarga.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
 
         ServicioPrueba.CerrandoMensajes(Sub() f.FormPrincipal.RespaldoIns.DescargarRespaldos("nomina-1-F.bak", "nomina", True))
-        Assert.Equal("nomina-1-F.bak", File.ReadAllText(Path.Combine(ServidorPrueba.Carpeta, "nomina.mdf")))
+        Assert.Equal(contenido, File.ReadAllBytes(Path.Combine(ServidorPrueba.Carpeta, "nomina.mdf")))
         Assert.False(File.Exists(Path.Combine(carpeta, "nomina-1-F.bak")))
     End Sub
 
