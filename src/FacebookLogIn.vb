@@ -30,17 +30,20 @@ Public Class FacebookLogIn
             ' Parses the body as form-encoded text, e.g. "access_token=abc&expires=5183999" gives
             ' "abc"; without "&" the whole remainder is kept.
             Dim shortAccessToken As String = responseStreamAccessToken.ReadToEnd.ToString.Replace("access_token=", "").Split("&")(0)
+            responseStreamAccessToken.Close()
 
             ' Trades the short-lived token for a long-lived one through the fb_exchange_token
             ' grant.
             Dim requestLongAccessToken As HttpWebRequest = WebRequest.Create(New Uri("https://graph.facebook.com/oauth/access_token?grant_type=fb_exchange_token&client_id=YOUR_APP_ID&client_secret=YOUR_APP_SECRET&fb_exchange_token=" & shortAccessToken))
             Dim responseStreamLongAccessToken As New StreamReader(requestLongAccessToken.GetResponse().GetResponseStream)
             Dim longAccessToken As String = responseStreamLongAccessToken.ReadToEnd.ToString.Replace("access_token=", "").Split("&")(0)
+            responseStreamLongAccessToken.Close()
 
             Dim requestUserDetails As HttpWebRequest = WebRequest.Create(New Uri("https://graph.facebook.com/me?fields=name,email,id&access_token=" & shortAccessToken))
             Dim responseStreamUserDetails As New StreamReader(requestUserDetails.GetResponse.GetResponseStream)
             Dim data As String = String.Empty
             Dim responseUserDetails As String = responseStreamUserDetails.ReadToEnd
+            responseStreamUserDetails.Close()
             Dim js As New JavaScriptSerializer
 
 

@@ -142,12 +142,13 @@ Public Class FrmConexion
         Dim Culture As New CultureInfo(CultureString)
         Dim res As New ComponentResourceManager(MyBase.GetType)
         res.ApplyResources(Me, "$this", Culture)
-        For Each ctl As Control In Me.Controls
+        For Each ctl As Control In Me.Controls.Cast(Of Control).ToList()
             If ctl.Name = "Panel1" Or ctl.Name = "" Or ctl.Name = "TsStatus" Then
 
             Else
                 Me.Controls.Remove(ctl)
                 res.ApplyResources(ctl, ctl.Name, Culture)
+                ctl.Dispose()
             End If
         Next
         a = System.Reflection.Assembly.GetExecutingAssembly
@@ -157,6 +158,12 @@ Public Class FrmConexion
     End Sub
     Private Sub RecargarTodo()
         InitializeComponent()
+        LblBases.Text = rm.GetString("Basesdedatos")
+        LblPassword.Text = rm.GetString("Contrasena")
+        LblServidor.Text = rm.GetString("Servidor")
+        LblUsuario.Text = rm.GetString("Usuario")
+        BtnGuardarCnx.Text = rm.GetString("Conectar")
+        GrpAutentificacion.Text = rm.GetString("Autenticacion")
         Dim f1 As New FuncionesBd
         f1.ListarBD(Me)
         SeleccionarBD()

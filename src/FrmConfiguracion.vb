@@ -88,7 +88,7 @@ Public Class FrmConfiguracion
         If My.MySettings.Default.Kpbsmax <> "" Then
             TrackBar1.Maximum = My.MySettings.Default.Kpbsmax
         End If
-        TrackBar1.Value = CInt(TxtKbps.Text)
+        TrackBar1.Value = Math.Max(TrackBar1.Minimum, Math.Min(CInt(Val(TxtKbps.Text)), TrackBar1.Maximum))
 
 
     End Sub
@@ -419,9 +419,10 @@ Public Class FrmConfiguracion
 
 
     Private Sub BtnRutaRespaldo_Click(sender As System.Object, e As System.EventArgs) Handles BtnRutaRespaldo.Click
-        FolderBrowserDialog1.ShowDialog()
-        TxtRutaRespaldo.Text = FolderBrowserDialog1.SelectedPath
-        My.MySettings.Default.RutaRespaldo = TxtRutaRespaldo.Text
+        If FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then
+            TxtRutaRespaldo.Text = FolderBrowserDialog1.SelectedPath
+            My.MySettings.Default.RutaRespaldo = TxtRutaRespaldo.Text
+        End If
     End Sub
 
 
@@ -474,12 +475,13 @@ Public Class FrmConfiguracion
         '' if a control has a resource entry in the currently loaded .resx resource file
         '' then update it.
         oResourceManager.ApplyResources(Me, "$this", culture)
-        For Each ctl As Control In Me.Controls
+        For Each ctl As Control In Me.Controls.Cast(Of Control).ToList()
             If ctl.Name = "Panel1" Or ctl.Name = "" Or ctl.Name = "TsStatus" Then
                 Continue For
             Else
                 Me.Controls.Remove(ctl)
                 oResourceManager.ApplyResources(ctl, ctl.Name, culture)
+                ctl.Dispose()
 
             End If
         Next
@@ -523,6 +525,37 @@ Public Class FrmConfiguracion
         End If
 
         TxtCorreo.Text = My.MySettings.Default.Correo
+
+        ' The new controls also take the account, the speed, the contract list and the texts.
+        TxtUsuarioBrabeTia.Text = My.MySettings.Default.UsuarioQS
+        TxtPasswordUsuarioBrabeTia.Text = My.MySettings.Default.PassQS
+        TxtKbps.Text = My.MySettings.Default.Kpbs
+        ObtenerContratos()
+        If My.MySettings.Default.Kpbsmax <> "" Then
+            TrackBar1.Maximum = My.MySettings.Default.Kpbsmax
+        End If
+        TrackBar1.Value = Math.Max(TrackBar1.Minimum, Math.Min(CInt(Val(TxtKbps.Text)), TrackBar1.Maximum))
+
+        LblDomingo.Text = rm.GetString("Domingo")
+        LblLunes.Text = rm.GetString("Lunes")
+        LlMartes.Text = rm.GetString("Martes")
+        LblMiercoles.Text = rm.GetString("Miercoles")
+        LblJueves.Text = rm.GetString("Jueves")
+        LblViernes.Text = rm.GetString("Viernes")
+        LblSabado.Text = rm.GetString("Sabado")
+        GroupBox1.Text = rm.GetString("ServicioOnline")
+        GroupBox2.Text = rm.GetString("Correo")
+        LblCorreo.Text = rm.GetString("Correo")
+        ChkCorreoError.Text = rm.GetString("Enviarmaile")
+        ChkCorreoCompletar.Text = rm.GetString("Enviarmailc")
+        LblRutaRespaldo.Text = rm.GetString("RespaldoCarpeta")
+        Label3.Text = rm.GetString("LimiteT")
+        Button1.Text = rm.GetString("Velocidad")
+        BtnRespaldar.Text = rm.GetString("Respaldar")
+        ChkBorrar.Text = rm.GetString("Borrarsemana")
+        Label2.Text = rm.GetString("Usuario")
+        Label1.Text = rm.GetString("Contrasena")
+        Label4.Text = rm.GetString("Contrato")
 
     End Sub
  

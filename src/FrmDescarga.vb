@@ -102,8 +102,7 @@ Public Class FrmDescarga
 
     Private Sub BtnDescargar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDescargar.Click
 
-        ' With no selection the node is Nothing; Descargar then fails inside its Try, and nothing
-        ' is downloaded or shown.
+        ' With no selection the node is Nothing; Descargar then fails inside its Try and says so.
         Dim nodoSeleccionado As TreeNode = TreeListaDescarga.SelectedNode
 
         Dim del As New DescargarDelegada(AddressOf Me.Descargar)
@@ -142,7 +141,7 @@ Public Class FrmDescarga
             Else
 
                 ' A parent without children has no LastNode, so the call fails inside the Try and
-                ' nothing is downloaded.
+                ' the error is shown.
                 For k As Integer = 0 To nodo.LastNode.Index
 
                     'obtiene el nombre de la carpeta en el servidor
@@ -158,7 +157,7 @@ Public Class FrmDescarga
             End If
 
         Catch ex As Exception
-
+            MsgBox(If(nodo Is Nothing, rm.GetString("mensaje8"), ex.Message))
         End Try
 
     End Sub
@@ -177,9 +176,9 @@ Public Class FrmDescarga
 
             ' Output is in the same folder: the name without extension minus its last four
             ' characters, plus ".zip". For "C:\Resp\ventas_enc.dat", "ventas_enc" becomes
-            ' "C:\Resp\ventas.zip". The name must have at least four characters.
-            Dim rutaDestinoTemp As String = Path.GetDirectoryName(rutaSeleccionada) & "\" & Mid(Path.GetFileNameWithoutExtension(rutaSeleccionada), 1, Path.GetFileNameWithoutExtension(rutaSeleccionada).Length - 4) & ".zip"
+            ' "C:\Resp\ventas.zip". A shorter name shows the error below.
             Try
+                Dim rutaDestinoTemp As String = Path.GetDirectoryName(rutaSeleccionada) & "\" & Mid(Path.GetFileNameWithoutExtension(rutaSeleccionada), 1, Path.GetFileNameWithoutExtension(rutaSeleccionada).Length - 4) & ".zip"
                 Utilerias.EncriptarBak("ir9ajuO4oA2CGGNLmXO9aw==", rutaSeleccionada, rutaDestinoTemp, False)
                 ' Success shows mensaje6; failure shows mensaje7 followed by the exception text.
                 MsgBox(rm.GetString("mensaje6"))
@@ -206,11 +205,12 @@ Public Class FrmDescarga
 
         resources.ApplyResources(Me, "$this", Culture)
 
-        For Each ctl As Control In Me.Controls
+        For Each ctl As Control In Me.Controls.Cast(Of Control).ToList()
             If ctl.Name = "Panel1" Or ctl.Name = "" Or ctl.Name = "TsStatus" Then
             Else
                 Me.Controls.Remove(ctl)
                 resources.ApplyResources(ctl, ctl.Name, Culture)
+                ctl.Dispose()
             End If
         Next
 
@@ -218,7 +218,9 @@ Public Class FrmDescarga
         rm = Nothing
         rm = New ResourceManager("GarroVan.textos", ensamblado)
         InitializeComponent()
-
+        BtnListar.Text = rm.GetString("RespaldosAlm")
+        BtnDescargar.Text = rm.GetString("Restaurar")
+        BtnDes.Text = rm.GetString("Desencriptar")
 
     End Sub
 

@@ -180,7 +180,7 @@ Public Class FrmPrincipal
                                     MostrarMensaje(rm.GetString("mensajeStatus3"))
                                 Catch
                                 End Try
-                                Exit Sub
+                                Continue For
                             End If
 
                             My.Settings.FechaUltRespaldo = hoy.Date
@@ -202,7 +202,7 @@ Public Class FrmPrincipal
                                 Catch
                                 End Try
                                 RespaldoIns.Subiendo = False
-                                Exit Sub
+                                Continue For
                             End If
 
                             Try
@@ -240,6 +240,8 @@ Public Class FrmPrincipal
                                 Try
                                     MostrarMensaje(rm.GetString("mensajeStatus10"))
                                     pendientes()
+                                    ' pendientes ends by clearing the flag; this backup is still uploading.
+                                    RespaldoIns.Subiendo = True
                                 Catch ex As Exception
                                     RespaldoIns.Subiendo = False
                                 End Try
@@ -407,7 +409,7 @@ Public Class FrmPrincipal
                                     MostrarMensaje(rm.GetString("mensajeStatus3"))
                                 Catch
                                 End Try
-                                Exit Function
+                                Continue For
                             End If
 
                             My.Settings.FechaUltRespaldo = hoy.Date
@@ -428,7 +430,7 @@ Public Class FrmPrincipal
                                 Catch
                                 End Try
                                 RespaldoIns.Subiendo = False
-                                Exit Function
+                                Continue For
                             End If
 
                             Try
@@ -466,6 +468,8 @@ Public Class FrmPrincipal
                                 Try
                                     MostrarMensaje(rm.GetString("mensajeStatus10"))
                                     pendientes()
+                                    ' pendientes ends by clearing the flag; this backup is still uploading.
+                                    RespaldoIns.Subiendo = True
                                 Catch ex As Exception
                                     RespaldoIns.Subiendo = False
                                 End Try
@@ -606,7 +610,9 @@ Public Class FrmPrincipal
             Dim parametros() As String
             parametros = args(0).Replace("brabetia://", "").TrimEnd("/").Split("--", 2, StringSplitOptions.RemoveEmptyEntries)
 
-            If parametros.Length = 2 Then
+            ' A link that names another account than the saved one replaces it only when the user agrees.
+            If parametros.Length = 2 AndAlso (My.Settings.UsuarioQS = "" OrElse My.Settings.UsuarioQS = parametros(0) OrElse
+                    MsgBox(String.Format(rm.GetString("mensajeCuenta"), parametros(0)), MsgBoxStyle.YesNo, "GarroVan") = MsgBoxResult.Yes) Then
 
                 My.Settings.UsuarioQS = parametros(0)
                 My.Settings.PassQS = Utilerias.Desencriptar(parametros(1))
@@ -780,10 +786,11 @@ Public Class FrmPrincipal
         'Let the component manager do its work. All forms as well as all controls inside the form will be changed automatically. 
         Dim resources As New System.ComponentModel.ComponentResourceManager(Me.GetType())
         resources.ApplyResources(Me, "$this", currentLangue)
-        For Each ctrl As Control In Me.Controls
+        For Each ctrl As Control In Me.Controls.Cast(Of Control).ToList()
             If ctrl.Name <> "Panel1" And ctrl.Name <> "" And ctrl.Name <> "TsStatus" Then
                 Me.Controls.Remove(ctrl)
                 resources.ApplyResources(ctrl, ctrl.Name, currentLangue)
+                ctrl.Dispose()
             End If
         Next
         ensamblado = System.Reflection.Assembly.GetExecutingAssembly
@@ -796,6 +803,7 @@ Public Class FrmPrincipal
 
     Private Sub RecargarTodo()
         InitializeComponent()
+        If notifyIconBRABETIA IsNot Nothing Then notifyIconBRABETIA.Dispose()
         notifyIconBRABETIA = Nothing
         notifyIconBRABETIA = New NotifyIcon
         notifyIconBRABETIA.Text = "GarroVan"
@@ -835,8 +843,11 @@ Public Class FrmPrincipal
     Private Sub FrmPrincipal_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         My.Settings.Save()
         My.Settings.Default.Save()
-        Me.WindowState = FormWindowState.Minimized
-        e.Cancel = True
+        ' Closing the window hides it to the tray; a Windows shutdown or logoff ends the program.
+        If e.CloseReason <> CloseReason.WindowsShutDown Then
+            Me.WindowState = FormWindowState.Minimized
+            e.Cancel = True
+        End If
     End Sub
 
     Private Sub FrmPrincipal_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown

@@ -58,12 +58,12 @@ Public Class ListaBD
             Dim fil() As DataRow = Nothing
 
             Try
-                fil = dsLista.Tables("BD").Select("NombreBd='" + NombreBd + "'")
+                fil = dsLista.Tables("BD").Select("NombreBd='" + NombreBd.Replace("'", "''") + "'")
             Catch ex As Exception
 
             End Try
 
-            If fil Is Nothing Or fil.Length = 0 Then
+            If fil Is Nothing OrElse fil.Length = 0 Then
 
                 dsLista.Tables("BD").Rows.Add(Fila)
             Else
@@ -100,7 +100,7 @@ Public Class ListaBD
             Dim fil() As DataRow = Nothing
 
             Try
-                fil = dsLista.Tables("BD").Select("NombreBd='" + NombreBd + "'")
+                fil = dsLista.Tables("BD").Select("NombreBd='" + NombreBd.Replace("'", "''") + "'")
             Catch ex As Exception
 
             End Try
@@ -158,7 +158,7 @@ Public Class ListaBD
         Try
 
             Try
-                fil = dsLista.Tables("BD").Select("NombreBd='" + NombreBd + "'")
+                fil = dsLista.Tables("BD").Select("NombreBd='" + NombreBd.Replace("'", "''") + "'")
             Catch ex As Exception
 
             End Try

@@ -78,12 +78,12 @@ Public Class Pendientes
             Try
                 ' A row is a duplicate when both Ruta and Tipo match. A duplicate is not added,
                 ' and the existing row keeps its old values.
-                fil = dsPendientes.Tables("Pendientes").Select("Ruta='" + Ruta + "' and Tipo='" + tipo + "'")
+                fil = dsPendientes.Tables("Pendientes").Select("Ruta='" + Ruta.Replace("'", "''") + "' and Tipo='" + tipo.Replace("'", "''") + "'")
             Catch ex As Exception
 
             End Try
 
-            If fil Is Nothing Or fil.Length = 0 Then
+            If fil Is Nothing OrElse fil.Length = 0 Then
 
                 dsPendientes.Tables("Pendientes").Rows.Add(Fila)
 
@@ -109,7 +109,7 @@ Public Class Pendientes
             Dim fil() As DataRow = Nothing
 
             Try
-                fil = dsPendientes.Tables("Pendientes").Select("Ruta='" + Ruta + "' and Tipo='" + tipo + "'")
+                fil = dsPendientes.Tables("Pendientes").Select("Ruta='" + Ruta.Replace("'", "''") + "' and Tipo='" + tipo.Replace("'", "''") + "'")
             Catch ex As Exception
 
             End Try

@@ -159,8 +159,9 @@ Public Class Respaldo
         Dim cnx As New SqlConnection(sqb.ConnectionString)
         Try
             cnx.Open()
-            Dim Sql As String = "DECLARE @KillCommandSQL VARCHAR(max); SELECT @KillCommandSQL = COALESCE(@KillCommandSQL,'') +   'KILL ' + convert(VARCHAR(10),SysProcesses.spid)+   ';' FROM master..SysProcesses WHERE DB_NAME(DBId)='vc3d'; EXEC (@KillCommandSQL)"
+            Dim Sql As String = "DECLARE @KillCommandSQL VARCHAR(max); SELECT @KillCommandSQL = COALESCE(@KillCommandSQL,'') +   'KILL ' + convert(VARCHAR(10),SysProcesses.spid)+   ';' FROM master..SysProcesses WHERE DB_NAME(DBId)=@NomBD; EXEC (@KillCommandSQL)"
             Dim comm As New SqlCommand(Sql, cnx)
+            comm.Parameters.AddWithValue("@NomBD", NomBD)
             comm.ExecuteNonQuery()
             cnx.Close()
         Catch ex As Exception
@@ -243,7 +244,7 @@ Public Class Respaldo
             End Try
 
             If Fecha = "" Then
-                Fecha = String.Format("{0:dd/MM/yyyy hh:mm:ss}", System.DateTime.UtcNow)
+                Fecha = String.Format("{0:dd/MM/yyyy HH:mm:ss}", System.DateTime.UtcNow)
             End If
 
             req.NomBD = NomBD
@@ -316,6 +317,9 @@ Public Class Respaldo
                 If R.Descripcion = "Completo" Then
                     Pendientes.Eliminar(NombreDes, TipoRespaldo)
                     servicio.FinalizarRespaldo(New FinalizarRespaldoRequest)
+                ElseIf R.Err <> 0 Then
+                    R2.Err = True
+                    R2.mensaje = " servicio: " & R.Descripcion
                 End If
 
             Else
@@ -428,6 +432,7 @@ Public Class Respaldo
         Catch ex As Exception
             MsgBox(ex.ToString)
             CrearServicio()
+            Return False
         End Try
 
         Return True
@@ -445,6 +450,7 @@ Public Class Respaldo
         Dim R2 As New Respuesta
         R2.Err = False
         R2.mensaje = ""
+        Dim intentos As Integer = 0
         Do
             Try
                 If My.MySettings.Default.IDContrato <> Nothing Then
@@ -460,7 +466,9 @@ Public Class Respaldo
 
                 R2.mensaje = ex.Message
                 CrearServicio()
-                Continue Do
+                ' One more try on the new channel; a service that still fails ends the check.
+                intentos += 1
+                If intentos < 2 Then Continue Do
             End Try
             Exit Do
         Loop

@@ -27,13 +27,12 @@ Module Utilerias
             If (success <> True) Then
                 MsgBox("Error no se comprimio el archivo", , "Error")
             Else
-                success = zip.AppendFiles(ruta, True)
-                success = zip.WriteZipAndClose()
+                success = zip.AppendFiles(ruta, True) AndAlso zip.WriteZipAndClose()
             End If
+            Return success
         Catch ex As Exception
             Return False
         End Try
-        Return True
     End Function
 
     Public Function DesComprimir(ByVal ruta As String, ByRef ruta2 As String) As Boolean
@@ -102,52 +101,58 @@ Module Utilerias
         Dim in_fs As New FileStream(in_file, FileMode.Open, FileAccess.Read)
         Dim out_fs As New FileStream(out_file, FileMode.Create, FileAccess.Write)
 
-        Dim crypto As New TripleDESCryptoServiceProvider
+        ' The files are closed even when the copy fails, as on a wrong key or bad padding.
+        Try
+            Dim crypto As New TripleDESCryptoServiceProvider
 
-        Dim key_size_bits As Integer = 0
-        Dim bits As Integer = 1024
-        Do
-            If crypto.ValidKeySize(bits) Then
-                key_size_bits = bits
-                Exit Do
+            Dim key_size_bits As Integer = 0
+            Dim bits As Integer = 1024
+            Do
+                If crypto.ValidKeySize(bits) Then
+                    key_size_bits = bits
+                    Exit Do
+                End If
+                bits -= 1
+            Loop Until bits < 1
+            ' Will always exit when bits < 1.
+
+            Dim block_size_bits As Integer = crypto.BlockSize
+
+            Dim key() As Byte = Nothing
+            Dim iv() As Byte = Nothing
+            MakeKeyAndIV(password, key_size_bits, block_size_bits, key, iv)
+
+            ' Make the encryptor or decryptor.
+            Dim crypto_transform As ICryptoTransform
+            If encrypt Then
+                crypto_transform = crypto.CreateEncryptor(key, iv)
+            Else
+                crypto_transform = crypto.CreateDecryptor(key, iv)
             End If
-            bits -= 1
-        Loop Until bits < 1
-        ' Will always exit when bits < 1.
 
-        Dim block_size_bits As Integer = crypto.BlockSize
+            ' Create a CryptoStream to perform encryption.
+            Dim crypto_stream As New CryptoStream(out_fs, crypto_transform, CryptoStreamMode.Write)
 
-        Dim key() As Byte = Nothing
-        Dim iv() As Byte = Nothing
-        MakeKeyAndIV(password, key_size_bits, block_size_bits, key, iv)
+            ' Copy the data through the CryptoStream.
+            Dim buffer(1024) As Byte
+            Dim bytes_read As Integer
+            Do
+                bytes_read = in_fs.Read(buffer, 0, 1024)
+                If bytes_read = 0 Then Exit Do
+                crypto_stream.Write(buffer, 0, bytes_read)
+            Loop
+            ' Close the output file.
+            crypto_stream.Close()
 
-        ' Make the encryptor or decryptor.
-        Dim crypto_transform As ICryptoTransform
-        If encrypt Then
-            crypto_transform = crypto.CreateEncryptor(key, iv)
-        Else
-            crypto_transform = crypto.CreateDecryptor(key, iv)
-        End If
+            ' Close the input file.
+            in_fs.Close()
 
-        ' Create a CryptoStream to perform encryption.
-        Dim crypto_stream As New CryptoStream(out_fs, crypto_transform, CryptoStreamMode.Write)
-
-        ' Copy the data through the CryptoStream.
-        Dim buffer(1024) As Byte
-        Dim bytes_read As Integer
-        Do
-            bytes_read = in_fs.Read(buffer, 0, 1024)
-            If bytes_read = 0 Then Exit Do
-            crypto_stream.Write(buffer, 0, bytes_read)
-        Loop
-        ' Close the output file.
-        crypto_stream.Close()
-
-        ' Close the input file.
-        in_fs.Close()
-
-        ' Close the output file.
-        out_fs.Close()
+            ' Close the output file.
+            out_fs.Close()
+        Finally
+            in_fs.Close()
+            out_fs.Close()
+        End Try
     End Sub
 
     Private Sub MakeKeyAndIV(ByVal password As String, ByVal key_size_bits As Integer, ByVal block_size_bits As Integer, ByRef key() As Byte, ByRef iv() As Byte)
@@ -233,7 +238,7 @@ Module Utilerias
     End Function
 
     Function ValidarCorreo(ByVal correo As String) As Boolean
-        Dim regEx As New System.Text.RegularExpressions.Regex("^([\w\.\-]+)@([\w\-]+)((\.(\w){2,3})+)$")
+        Dim regEx As New System.Text.RegularExpressions.Regex("^([\w\.\-]+)@([\w\-]+)((\.(\w){2,})+)$")
 
         If Not regEx.IsMatch(correo) Then
             Return False
@@ -309,9 +314,9 @@ Module Utilerias
             FechaFin = Convert.ToDateTime(DsRespaldos.Tables("Full").Rows(0).Item("backup_finish_date"))
 
             'Verificar si el ultimo respaldo completo fue hecho cuando ya estaba incluido en la lista de servidor
-            If (String.Format("{0:dd/MM/yyyy hh:mm}", FechaNVO)) = (String.Format("{0:dd/MM/yyyy hh:mm}", FechaFin)) Then
+            If (String.Format("{0:dd/MM/yyyy HH:mm}", FechaNVO)) = (String.Format("{0:dd/MM/yyyy HH:mm}", FechaFin)) Then
                 If (respalZ(0).Item("FechaUltRespDiff") <> "") Then
-                    FechaNVO = Convert.ToDateTime(My.Settings.RespDiff)
+                    FechaNVO = Convert.ToDateTime(respalZ(0).Item("FechaUltRespDiff"))
                 Else
                     TipoRespaldo.Err = False
                     TipoRespaldo.mensaje = "D"
@@ -320,7 +325,7 @@ Module Utilerias
                 FechaFin = Convert.ToDateTime(DsRespaldos.Tables("Diff").Rows(0).Item("backup_finish_date"))
 
                 'Verificar si el ultimo respaldo diferencial fue hecho cuando ya estaba incluido en la lista de servidor
-                If (String.Format("{0:dd/MM/yyyy hh:mm}", FechaNVO)) = (String.Format("{0:dd/MM/yyyy hh:mm}", FechaFin)) Then
+                If (String.Format("{0:dd/MM/yyyy HH:mm}", FechaNVO)) = (String.Format("{0:dd/MM/yyyy HH:mm}", FechaFin)) Then
                     TipoRespaldo.Err = False
                     TipoRespaldo.mensaje = "D"
                     Return TipoRespaldo
@@ -383,6 +388,8 @@ Module Utilerias
             If DesComprimir(archivo, archivo) Then
                 NamArch = System.IO.Path.GetFileNameWithoutExtension(archivo)
                 tipo = Mid(NamArch, NamArch.Length)
+            Else
+                Exit Sub
             End If
         ElseIf ext = ".bak" Then
             tipo = Mid(NamArch, NamArch.Length)
@@ -395,6 +402,8 @@ Module Utilerias
             If DesComprimir(nuevoarchivo, archivo) Then
                 NamArch = System.IO.Path.GetFileNameWithoutExtension(archivo)
                 tipo = Mid(NamArch, NamArch.Length)
+            Else
+                Exit Sub
             End If
 
         Else
@@ -492,8 +501,14 @@ Module Utilerias
     End Sub
     Sub borrarRespaldos(ByVal nombd As String, ByVal ArchivoOmitir As String)
         Try
+            ' A backup's name is the database's, a dash, then its date: "ventas-20261215 930-F...". The
+            ' file to keep comes with the program's backslashes, the files found with this system's.
+            Dim nombreRespaldo As New System.Text.RegularExpressions.Regex("^" & System.Text.RegularExpressions.Regex.Escape(nombd) & "-\d{8} \d{3,4}-")
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(My.Settings.RutaRespaldo, Microsoft.VisualBasic.FileIO.SearchOption.SearchAllSubDirectories, nombd & "*.*")
-                If foundFile <> ArchivoOmitir Then System.IO.File.Delete(foundFile)
+                Try
+                    If foundFile <> ArchivoOmitir.Replace("\"c, Path.DirectorySeparatorChar) AndAlso nombreRespaldo.IsMatch(Path.GetFileName(foundFile)) Then System.IO.File.Delete(foundFile)
+                Catch ex As Exception
+                End Try
             Next
         Catch ex As Exception
         End Try

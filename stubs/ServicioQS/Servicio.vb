@@ -2,6 +2,7 @@
 ' QS.ISrvGarroVan over net.tcp on 127.0.0.1 with the binding that Respaldo.CrearServicio uses.
 ' Accounts, contracts and plans are read from CARPETA/datos.xml; uploaded files are stored in
 ' CARPETA/archivos/CONTRATO/BASE/, listed in upload order in CARPETA/archivos/CONTRATO/lista.txt.
+' A backup larger than the contract's plan (LimiteMB) is refused as its packets pass the limit.
 ' The plan and expiry checks are the service's billing: every account is unpaid, and only a test's
 ' own in-process call to MarcarPagada sets one paid. The operations the program never calls throw
 ' NotSupportedException.
@@ -22,6 +23,7 @@ Public Class Servicio
     Private rutaFinal As String
     Private entradaLista As String
     Private totalBytes As Long
+    Private limiteBytes As Double
 
 #Region "Host"
 
@@ -184,10 +186,10 @@ Public Class Servicio
     Public Function IniciarConexionNuevo(ByVal request As ContenidoRemotoNuevo) As Respuesta Implements ISrvGarroVan.IniciarConexionNuevo
         Dim datos = Leer()
         If Cuenta(datos, request.Usuario) Is Nothing Then Return New Respuesta(1, 0, "Usuario desconocido")
-        If Not Contratos(datos, request.Usuario).Any(Function(c) CStr(c.@IDPlanContratado) = request.IDContrato) Then
-            Return New Respuesta(1, 0, "El contrato no es de esta cuenta")
-        End If
+        Dim contrato = Contratos(datos, request.Usuario).FirstOrDefault(Function(c) CStr(c.@IDPlanContratado) = request.IDContrato)
+        If contrato Is Nothing Then Return New Respuesta(1, 0, "El contrato no es de esta cuenta")
         usuarioSesion = request.Usuario
+        limiteBytes = Limite(datos, contrato) * 1048576
         Dim nombre As String = NombreWindows(request.Nombre)
         Dim base As String = NombreWindows(request.NomBD)
         Dim carpetaBase = Path.Combine(CarpetaContrato(request.IDContrato), base)
@@ -206,6 +208,11 @@ Public Class Servicio
             If request.Contenido IsNot Nothing Then fs.Write(request.Contenido, 0, request.Contenido.Length)
         End Using
         Dim recibidos As Long = New FileInfo(rutaParte).Length
+        If recibidos > limiteBytes Then
+            File.Delete(rutaParte)
+            rutaParte = Nothing
+            Return New Respuesta(1, recibidos, "El respaldo no cabe en el plan del contrato")
+        End If
         If recibidos < totalBytes Then Return New Respuesta(0, recibidos, "")
         SyncLock cerrojo
             File.Delete(rutaFinal)

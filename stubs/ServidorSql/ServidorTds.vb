@@ -3,8 +3,11 @@
 ' batches and RPC sp_executesql with their parameters. It answers the statements that GarroVan
 ' sends (the database list, sp_helpdb sizes, BACKUP, RESTORE and the KILL batch) and refuses any
 ' other with an error. Each database is a file NAME.mdf in the data folder; master, model, msdb and
-' tempdb are always there. It also answers SQL Browser's instance query on UDP 127.0.0.1:1434.
+' tempdb are always there. Each session is in the database its login names (master by default);
+' the KILL batch ends the other sessions in the database it names, and RESTORE refuses a database
+' that another session is in. It also answers SQL Browser's instance query on UDP 127.0.0.1:1434.
 Imports System.Globalization
+Imports System.Text.RegularExpressions
 
 Public Class ServidorTds
 
@@ -19,6 +22,9 @@ Public Class ServidorTds
     Private ReadOnly carpeta As String
     Private escucha As TcpListener
     Private navegador As UdpClient
+    ' The open sessions and the database each one is in.
+    Private ReadOnly sesiones As New Dictionary(Of TcpClient, String)
+    <ThreadStatic> Private Shared sesionActual As TcpClient
 
     Public Sub New(ByVal puerto As Integer, ByVal usuario As String, ByVal clave As String, ByVal carpeta As String)
         Me.Puerto = puerto
@@ -82,6 +88,7 @@ Public Class ServidorTds
 #Region "Conexión"
 
     Private Sub Atender(ByVal cliente As TcpClient)
+        sesionActual = cliente
         Using cliente
             Dim s As NetworkStream = cliente.GetStream()
             Try
@@ -97,6 +104,9 @@ Public Class ServidorTds
                             Dim aceptado As Boolean = Login(datos, respuesta)
                             Enviar(s, respuesta.Bytes)
                             If Not aceptado Then Exit Do
+                            SyncLock sesiones
+                                sesiones(cliente) = BaseDelLogin(datos)
+                            End SyncLock
                         Case &H1
                             Dim pos As Integer = BitConverter.ToInt32(datos, 0)
                             Enviar(s, Ejecutar(Encoding.Unicode.GetString(datos, pos, datos.Length - pos), New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase), False))
@@ -111,9 +121,20 @@ Public Class ServidorTds
                     End Select
                 Loop
             Catch ex As IOException
+            Finally
+                SyncLock sesiones
+                    sesiones.Remove(cliente)
+                End SyncLock
             End Try
         End Using
     End Sub
+
+    ' The other sessions in a database.
+    Private Function Otras(ByVal baseDatos As String) As List(Of TcpClient)
+        SyncLock sesiones
+            Return sesiones.Where(Function(p) p.Key IsNot sesionActual AndAlso p.Value.Equals(baseDatos, StringComparison.OrdinalIgnoreCase)).Select(Function(p) p.Key).ToList()
+        End SyncLock
+    End Function
 
     Private Shared Function LeerMensaje(ByVal s As Stream, ByRef tipo As Byte) As Byte()
         Dim mensaje As New MemoryStream
@@ -180,13 +201,24 @@ Public Class ServidorTds
             r.Done(&HFD, 2, 0)
             Return False
         End If
-        r.EnvCambio(1, "master", "master")
+        Dim baseDatos As String = BaseDelLogin(datos)
+        If Not Sistema.Contains(baseDatos, StringComparer.OrdinalIgnoreCase) AndAlso Not File.Exists(Path.Combine(carpeta, baseDatos & ".mdf")) Then
+            r.Error(4060, 11, "Cannot open database '" & baseDatos & "' requested by the login. The login failed.")
+            r.Done(&HFD, 2, 0)
+            Return False
+        End If
+        r.EnvCambio(1, baseDatos, "master")
         r.EnvBinario(7, Intercalacion, New Byte() {})
         r.EnvCambio(2, "us_english", "")
         r.EnvCambio(4, TamPaquete.ToString(), TamPaquete.ToString())
         r.LoginAck()
         r.Done(&HFD, 0, 0)
         Return True
+    End Function
+
+    ' The login's database (ibDatabase, cchDatabase at 68), master when it names none.
+    Private Shared Function BaseDelLogin(ByVal datos As Byte()) As String
+        Return If(Cadena(datos, 68) = "", "master", Cadena(datos, 68))
     End Function
 
     Private Shared Function Cadena(ByVal datos As Byte(), ByVal posicion As Integer) As String
@@ -296,8 +328,19 @@ Public Class ServidorTds
                 If Not File.Exists(ArchivoBd(nombre)) Then Throw New ErrorSql(911, "Database '" & nombre & "' does not exist. Make sure that the name is entered correctly.")
                 Copiar(ArchivoBd(nombre), Parametro(parametros, "@Ruta"), True)
             ElseIf texto.StartsWith("restore database ") Then
+                If Otras(Parametro(parametros, "@NomBD")).Count > 0 Then Throw New ErrorSql(3101, "Exclusive access could not be obtained because the database is in use.")
                 Copiar(ArchivoBd(Parametro(parametros, "@NomBD")), Parametro(parametros, "@Ruta"), False)
             ElseIf texto.Contains("kill ") AndAlso texto.Contains("master..sysprocesses") Then
+                ' The sessions WHERE DB_NAME(DBId) = 'name' or = @parameter.
+                Dim filtro As Match = Regex.Match(sql, "DB_NAME\(DBId\)\s*=\s*(?:'([^']*)'|(@\w+))", RegexOptions.IgnoreCase)
+                If filtro.Success Then
+                    For Each otra As TcpClient In Otras(If(filtro.Groups(1).Success, filtro.Groups(1).Value, Parametro(parametros, filtro.Groups(2).Value)))
+                        SyncLock sesiones
+                            sesiones.Remove(otra)
+                        End SyncLock
+                        otra.Client.Shutdown(SocketShutdown.Both)
+                    Next
+                End If
                 filas = 0
             Else
                 Throw New ErrorSql(102, "Incorrect syntax or statement not supported by this server: '" & sql & "'.")

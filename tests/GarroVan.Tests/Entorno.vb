@@ -102,21 +102,24 @@ Friend Module ServicioPrueba
     End Function
 
     ''' <summary>
-    ''' Runs a call of the program that ends with a message box, and closes the box.
+    ''' Runs a call of the program that shows message boxes or dialogs, closes them and counts them.
     ''' </summary>
-    Public Sub CerrandoMensajes(ByVal accion As Action)
+    Public Function CerrandoMensajes(ByVal accion As Action) As Integer
         Dim antes = Application.OpenForms.Cast(Of Form).ToList()
+        Dim cerradas As New HashSet(Of Form)
         Dim hilo As New Threading.Thread(Sub() accion())
         hilo.IsBackground = True
         hilo.Start()
         Dim limite = DateTime.Now.AddSeconds(60)
         While hilo.IsAlive AndAlso DateTime.Now < limite
             For Each caja In Application.OpenForms.Cast(Of Form).Except(antes).ToList()
+                cerradas.Add(caja)
                 caja.BeginInvoke(New Action(AddressOf caja.Close))
             Next
             Threading.Thread.Sleep(100)
         End While
         Assert.False(hilo.IsAlive)
-    End Sub
+        Return cerradas.Count
+    End Function
 
 End Module

@@ -19,6 +19,18 @@ Public Class InicioTests
     End Sub
 
     <Fact>
+    Public Sub CerrarLaVentanaLaOcultaSalvoAlApagarWindows()
+        Dim f As New FrmPrincipal
+        Dim cerrando = GetType(Form).GetMethod("OnFormClosing", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim usuario As New FormClosingEventArgs(CloseReason.UserClosing, False)
+        cerrando.Invoke(f, {usuario})
+        Assert.True(usuario.Cancel)
+        Dim apagado As New FormClosingEventArgs(CloseReason.WindowsShutDown, False)
+        cerrando.Invoke(f, {apagado})
+        Assert.False(apagado.Cancel)
+    End Sub
+
+    <Fact>
     Public Sub ElIdiomaCambiaLosTextosYSeGuarda()
         Dim f = Entorno.Iniciar()
         Elegir(f, 1)
@@ -33,8 +45,18 @@ Public Class InicioTests
     <Fact>
     Public Sub LosAjustesGuardadosConservanSusValores()
         Ajustes.Idioma = "en"
+        Ajustes.Contrasena = "ClaveDeLaBase1"
+        Ajustes.PassQS = "ClaveDelServicio2"
+        Ajustes.CadenaConexion = "Data Source=127.0.0.1,14330;User ID=sa;Password=ClaveDeLaBase1"
         Ajustes.Save()
+        ' The passwords are not written as they are.
+        Dim archivos = Directory.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "user.config", SearchOption.AllDirectories)
+        Assert.NotEmpty(archivos)
+        Assert.All(archivos, Sub(a) Assert.DoesNotContain("ClaveD", File.ReadAllText(a)))
         Ajustes.Reload()
+        Assert.Equal("ClaveDeLaBase1", Ajustes.Contrasena)
+        Assert.Equal("ClaveDelServicio2", Ajustes.PassQS)
+        Assert.Equal("Data Source=127.0.0.1,14330;User ID=sa;Password=ClaveDeLaBase1", Ajustes.CadenaConexion)
         Assert.Equal("en", Ajustes.Idioma)
         Assert.Equal("100", Ajustes.Kpbs)
         Assert.Equal(0, Ajustes.IDContrato)

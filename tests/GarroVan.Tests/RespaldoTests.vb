@@ -48,6 +48,41 @@ Public Class RespaldoTests
     End Sub
 
     <Fact>
+    Public Sub UnaBaseQueFallaNoDetieneALasDemas()
+        Call New ListaBD().Agregar("", "", "borrada")
+        Elegir("compras", "contenido de compras")
+        principal.Respaldar(True)
+        Assert.Single(Guardados("compras"))
+        Assert.Equal(Date.Today, CDate(Ajustes.FechaUltRespaldo).Date)
+    End Sub
+
+    <Fact>
+    Public Sub BorrarQuitaSoloLosRespaldosViejosDeLaBase()
+        Ajustes.Borrar = "1"
+        Dim otros = {"gastos2-20261201 930-F.zip.des", "gastos-viejo-20261201 930-F.zip.des"}
+        For Each viejo In otros.Concat({"gastos-20261201 930-F.zip.des"})
+            File.WriteAllText(Path.Combine(carpeta, viejo), "x")
+        Next
+        Elegir("gastos", "contenido de gastos")
+        principal.Respaldar(True)
+        Dim subido = Path.GetFileName(Assert.Single(Guardados("gastos")))
+        Assert.Equal(otros.Concat({subido}).OrderBy(Function(a) a, StringComparer.Ordinal), Directory.GetFiles(carpeta).Select(Function(a) Path.GetFileName(a)).OrderBy(Function(a) a, StringComparer.Ordinal))
+    End Sub
+
+    <Fact>
+    Public Sub UnaSubidaQueElServicioCortaNoSeDaPorSubida()
+        ServidorPrueba.Cadena()
+        Dim contenido(3000000) As Byte
+        Call New Random(3).NextBytes(contenido)
+        File.WriteAllBytes(Path.Combine(ServidorPrueba.Carpeta, "grande.mdf"), contenido)
+        Call New ListaBD().Agregar("", "", "grande")
+        principal.Respaldar(True)
+        Assert.StartsWith("Error al subir el respaldo:  servicio: El respaldo no cabe", principal.TxtMensaje.Text)
+        Assert.Empty(Guardados("grande"))
+        Assert.Single(New Pendientes().DevolverDS().Tables("Pendientes").Rows)
+    End Sub
+
+    <Fact>
     Public Sub ElMismoDiaSoloRevisaLosPendientes()
         Elegir("compras", "contenido de compras")
         Ajustes.FechaUltRespaldo = Date.Today

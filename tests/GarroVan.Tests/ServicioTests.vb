@@ -53,11 +53,23 @@ Public Class ServicioTests
 
     <Fact>
     Public Sub MideLaVelocidadDeSubida()
+        ' A saved speed above the saved maximum opens at the maximum.
+        Ajustes.Kpbs = "5000"
+        Ajustes.Kpbsmax = "1000"
         Dim f = Configuracion("prueba", "clave")
+        Assert.Equal(1000, f.TrackBar1.Value)
         f.Button1.PerformClick()
         Assert.True(CInt(f.TxtKbps.Text) > 0)
         Assert.Equal(f.TxtKbps.Text, Ajustes.Kpbsmax)
         Assert.Equal(CInt(f.TxtKbps.Text), f.TrackBar1.Value)
+    End Sub
+
+    <Fact>
+    Public Sub CancelarLaCarpetaDejaLaDeAntes()
+        Dim f = Configuracion("prueba", "clave")
+        Assert.Equal(1, ServicioPrueba.CerrandoMensajes(Sub() f.BtnRutaRespaldo.PerformClick()))
+        Assert.Equal(carpeta, Ajustes.RutaRespaldo)
+        Assert.Equal(carpeta, f.TxtRutaRespaldo.Text)
     End Sub
 
     <Fact>
@@ -75,6 +87,15 @@ Public Class ServicioTests
         Assert.True(r.ValidarServicioUsuario(3).Err)
         Ajustes.IDContrato = 8
         Assert.True(r.ValidarServicioUsuario(1).Err)
+
+        ' A service that can't be reached ends the check with an error.
+        Dim libre As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        libre.Start()
+        Ajustes.UrlServicio = "net.tcp://127.0.0.1:" & CType(libre.LocalEndpoint, Net.IPEndPoint).Port & "/SrvGarroVan"
+        libre.Stop()
+        Dim sinServicio = Task.Run(Function() New Respaldo().ValidarServicioUsuario(1))
+        Assert.True(sinServicio.Wait(60000))
+        Assert.True(sinServicio.Result.Err)
     End Sub
 
     <Fact>
@@ -86,7 +107,8 @@ Public Class ServicioTests
         Ajustes.Kpbs = "100"
         Dim contenido(300000) As Byte
         Call New Random(1).NextBytes(contenido)
-        Dim local = Path.Combine(carpeta, "ventas-20261215 930-F.zip.des")
+        Dim local = Path.Combine(carpeta, "copias d'ayer", "ventas-20261215 930-F.zip.des")
+        Directory.CreateDirectory(Path.GetDirectoryName(local))
         File.WriteAllBytes(local, contenido)
         Dim guardado = ServicioPrueba.Guardado(7, "ventas", Path.GetFileName(local))
         Directory.CreateDirectory(Path.GetDirectoryName(guardado))
@@ -121,6 +143,9 @@ Public Class ServicioTests
         Assert.Equal("nomina", f.TreeListaDescarga.Nodes(0).Text)
         Assert.Equal({"nomina-1-F.bak", "nomina-2-D.bak"}, f.TreeListaDescarga.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
 
+        ' Restoring with no backup chosen says so.
+        Dim descargar = GetType(FrmDescarga).GetMethod("Descargar", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Assert.Equal(1, ServicioPrueba.CerrandoMensajes(Sub() descargar.Invoke(f, {Nothing})))
         ServicioPrueba.CerrandoMensajes(Sub() f.FormPrincipal.RespaldoIns.DescargarRespaldos("nomina-1-F.bak", "nomina", True))
         Assert.Equal(contenido, File.ReadAllBytes(Path.Combine(ServidorPrueba.Carpeta, "nomina.mdf")))
         Assert.False(File.Exists(Path.Combine(carpeta, "nomina-1-F.bak")))

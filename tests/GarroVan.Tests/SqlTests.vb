@@ -47,11 +47,23 @@ Public Class SqlTests
 
     <Fact>
     Public Sub RestauraUnBakYFallaSinArchivo()
+        ServidorPrueba.CrearBase("copia", "contenido viejo")
+        Dim contenido = New String("c"c, 1200000)
         Dim bak = Path.Combine(carpeta, "copia-20261215 930-F.bak")
-        File.WriteAllText(bak, "contenido")
-        Utilerias.LlamarRestaurar(bak, "copia", True)
-        Assert.Equal("contenido", File.ReadAllText(Path.Combine(ServidorPrueba.Carpeta, "copia.mdf")))
+        File.WriteAllText(bak, contenido)
+        ' A session left open in the database is ended so that the restore can take it.
+        Using abierta As New SqlClient.SqlConnection(ServidorPrueba.Cadena().Replace("master", "copia") & ";Enlist=false")
+            abierta.Open()
+            Utilerias.LlamarRestaurar(bak, "copia", True)
+        End Using
+        Assert.Equal(contenido, File.ReadAllText(Path.Combine(ServidorPrueba.Carpeta, "copia.mdf")))
         Assert.False(File.Exists(bak))
+
+        ' A zip that can't be unzipped is not restored.
+        Dim zip = Path.Combine(carpeta, "copia-20261215 931-F.zip")
+        File.WriteAllText(zip, "no es un respaldo")
+        Utilerias.LlamarRestaurar(zip, "copia", True)
+        Assert.Equal(contenido, File.ReadAllText(Path.Combine(ServidorPrueba.Carpeta, "copia.mdf")))
 
         Dim r As New Respaldo With {.NomBD = "copia", .RutaArchivo = bak}
         Assert.True(r.RestaurarBD("WITH REPLACE").Err)
