@@ -175,7 +175,6 @@ Public Class FrmPrincipal
                             resp = RespaldoIns.Respaldar
 
                             If resp.Err Then
-                                RespaldoIns.Subiendo = False
                                 Try
                                     MostrarMensaje(rm.GetString("mensajeStatus3"))
                                 Catch
@@ -201,7 +200,6 @@ Public Class FrmPrincipal
                                     MostrarMensaje(rm.GetString("mensajeStatus4"))
                                 Catch
                                 End Try
-                                RespaldoIns.Subiendo = False
                                 Continue For
                             End If
 
@@ -404,7 +402,6 @@ Public Class FrmPrincipal
                             resp = RespaldoIns.Respaldar
 
                             If resp.Err Then
-                                RespaldoIns.Subiendo = False
                                 Try
                                     MostrarMensaje(rm.GetString("mensajeStatus3"))
                                 Catch
@@ -429,7 +426,6 @@ Public Class FrmPrincipal
                                     MostrarMensaje(rm.GetString("mensajeStatus4"))
                                 Catch
                                 End Try
-                                RespaldoIns.Subiendo = False
                                 Continue For
                             End If
 

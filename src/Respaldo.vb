@@ -570,12 +570,11 @@ Public Class Respaldo
                             End If
                             Resp = Respaldar()
                             If (Resp.Err) Then
-                                Subiendo = False
                                 Try
                                     FrmPrincipal.MostrarMensaje(rm.GetString("mensajeStatus3"))
                                 Catch ex As Exception
                                 End Try
-                                Exit Function
+                                Continue For
                             End If
 
                             My.MySettings.Default.FechaUltRespaldo = Fechaactual.Date
@@ -594,8 +593,7 @@ Public Class Respaldo
                                 Catch ex As Exception
                                 End Try
 
-                                Subiendo = False
-                                Exit Function
+                                Continue For
                             End If
                             Try
                                 FrmPrincipal.MostrarMensaje(rm.GetString("mensajeStatus9"))
