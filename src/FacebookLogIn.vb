@@ -2,6 +2,7 @@ Imports System
 Imports System.Windows.Forms
 Imports System.IO
 Imports System.Net
+Imports System.Web.Script.Serialization
 
 Public Class FacebookLogIn
     Private AppId As String = "YOUR_APP_ID"
