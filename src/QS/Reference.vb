@@ -366,4 +366,244 @@ Namespace QS
             Me.Archivo = Archivo
         End Sub
     End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="Respuesta", WrapperNamespace:="http://tempuri.org/", IsWrapped:=true)>  _
+    Partial  Public Class Respuesta
+        
+        ''' <summary>
+        ''' Err and NoPaq travel as SOAP headers, outside the Respuesta wrapper, while Descripcion
+        ''' is the only body member. Element names come from these field names and namespaces, so
+        ''' renaming a field or moving it between header and body breaks the match with the service.
+        ''' IniciarConexion, IniciarConexionNuevo, GuardarPaquete, SubirRespaldoPartesPOS,
+        ''' SubirArchivo, FinalizarRespaldo, ValidarServicio and ValidarServicioNuevo all use this
+        ''' reply type.
+        ''' </summary>
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public Err As Integer
+        
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public NoPaq As Long
+        
+        <System.ServiceModel.MessageBodyMemberAttribute(Namespace:="http://tempuri.org/", Order:=0)>  _
+        Public Descripcion As String
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal Err As Integer, ByVal NoPaq As Long, ByVal Descripcion As String)
+            MyBase.New
+            Me.Err = Err
+            Me.NoPaq = NoPaq
+            Me.Descripcion = Descripcion
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="ContenidoRemotoNuevo", WrapperNamespace:="http://tempuri.org/", IsWrapped:=true)>  _
+    Partial  Public Class ContenidoRemotoNuevo
+        
+        ''' <summary>
+        ''' This is the request for IniciarConexionNuevo. Every field except Archivo is a SOAP
+        ''' header, so credentials, dates and sizes travel outside the body and only the file bytes
+        ''' go in it. Renaming a field changes the header name the service looks for.
+        ''' </summary>
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public Contraseña As String
+        
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public Correo As String
+        
+        ''' <summary>
+        ''' FechaInicio, FechaResp and ZonaHor are plain strings, so they reach the service exactly
+        ''' as the caller formatted them, with no date or time-zone conversion.
+        ''' </summary>
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public FechaInicio As String
+        
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public FechaResp As String
+        
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public IDContrato As String
+        
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public NomBD As String
+        
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public Nombre As String
+        
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public Serv As Integer
+        
+        ''' <summary>
+        ''' TamañoArchivo is a string while TamañoComp and TamañoOrig are Double, so the caller
+        ''' formats the first one itself.
+        ''' </summary>
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public TamañoArchivo As String
+        
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public TamañoComp As Double
+        
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public TamañoOrig As Double
+        
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public Tipo As String
+        
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public Token As String
+        
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public Usuario As String
+        
+        <System.ServiceModel.MessageHeaderAttribute(Namespace:="http://tempuri.org/")>  _
+        Public ZonaHor As String
+        
+        ''' <summary>
+        ''' Archivo is a byte array, so the whole file is held in memory and sent as one message.
+        ''' Its size is therefore bound by the message size limits configured for the binding.
+        ''' </summary>
+        <System.ServiceModel.MessageBodyMemberAttribute(Namespace:="http://tempuri.org/", Order:=0)>  _
+        Public Archivo() As Byte
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal Contraseña As String, ByVal Correo As String, ByVal FechaInicio As String, ByVal FechaResp As String, ByVal IDContrato As String, ByVal NomBD As String, ByVal Nombre As String, ByVal Serv As Integer, ByVal TamañoArchivo As String, ByVal TamañoComp As Double, ByVal TamañoOrig As Double, ByVal Tipo As String, ByVal Token As String, ByVal Usuario As String, ByVal ZonaHor As String, ByVal Archivo() As Byte)
+            MyBase.New
+            Me.Contraseña = Contraseña
+            Me.Correo = Correo
+            Me.FechaInicio = FechaInicio
+            Me.FechaResp = FechaResp
+            Me.IDContrato = IDContrato
+            Me.NomBD = NomBD
+            Me.Nombre = Nombre
+            Me.Serv = Serv
+            Me.TamañoArchivo = TamañoArchivo
+            Me.TamañoComp = TamañoComp
+            Me.TamañoOrig = TamañoOrig
+            Me.Tipo = Tipo
+            Me.Token = Token
+            Me.Usuario = Usuario
+            Me.ZonaHor = ZonaHor
+            Me.Archivo = Archivo
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="PaqueteRemotoPOS", WrapperNamespace:="http://tempuri.org/", IsWrapped:=true)>  _
+    Partial  Public Class PaqueteRemotoPOS
+        
+        ''' <summary>
+        ''' Used both as the reply of IniciarConexionPOS and as the request of
+        ''' SubirRespaldoPartesPOS. All seven members are body elements, and Order fixes their
+        ''' sequence in the wrapper from Contenido (0) to tamaniototal (6). Renumbering or
+        ''' reordering them changes the XML order the other side expects.
+        ''' </summary>
+        <System.ServiceModel.MessageBodyMemberAttribute(Namespace:="http://tempuri.org/", Order:=0)>  _
+        Public Contenido() As Byte
+        
+        <System.ServiceModel.MessageBodyMemberAttribute(Namespace:="http://tempuri.org/", Order:=1)>  _
+        Public Descripcion As String
+        
+        <System.ServiceModel.MessageBodyMemberAttribute(Namespace:="http://tempuri.org/", Order:=2)>  _
+        Public DestinoArchivo As String
+        
+        <System.ServiceModel.MessageBodyMemberAttribute(Namespace:="http://tempuri.org/", Order:=3)>  _
+        Public Err As Integer
+        
+        ''' <summary>
+        ''' NoPaq is a Double here but a Long in Respuesta. A Double holds every whole number
+        ''' exactly only up to 9,007,199,254,740,992 (2^53); larger part numbers would round.
+        ''' </summary>
+        <System.ServiceModel.MessageBodyMemberAttribute(Namespace:="http://tempuri.org/", Order:=4)>  _
+        Public NoPaq As Double
+        
+        <System.ServiceModel.MessageBodyMemberAttribute(Namespace:="http://tempuri.org/", Order:=5)>  _
+        Public TamanoArchivo As Long
+        
+        ''' <summary>
+        ''' tamaniototal is an Integer, so it caps at 2,147,483,647, while TamanoArchivo beside it
+        ''' is a Long.
+        ''' </summary>
+        <System.ServiceModel.MessageBodyMemberAttribute(Namespace:="http://tempuri.org/", Order:=6)>  _
+        Public tamaniototal As Integer
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal Contenido() As Byte, ByVal Descripcion As String, ByVal DestinoArchivo As String, ByVal Err As Integer, ByVal NoPaq As Double, ByVal TamanoArchivo As Long, ByVal tamaniototal As Integer)
+            MyBase.New
+            Me.Contenido = Contenido
+            Me.Descripcion = Descripcion
+            Me.DestinoArchivo = DestinoArchivo
+            Me.Err = Err
+            Me.NoPaq = NoPaq
+            Me.TamanoArchivo = TamanoArchivo
+            Me.tamaniototal = tamaniototal
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="PaqueteRemoto", WrapperNamespace:="http://tempuri.org/", IsWrapped:=true)>  _
+    Partial  Public Class PaqueteRemoto
+        
+        <System.ServiceModel.MessageBodyMemberAttribute(Namespace:="http://tempuri.org/", Order:=0)>  _
+        Public Contenido() As Byte
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal Contenido() As Byte)
+            MyBase.New
+            Me.Contenido = Contenido
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="FinalizarRespaldo", WrapperNamespace:="http://tempuri.org/", IsWrapped:=true)>  _
+    Partial  Public Class FinalizarRespaldoRequest
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="ValidarServicio", WrapperNamespace:="http://tempuri.org/", IsWrapped:=true)>  _
+    Partial  Public Class ValidarServicioRequest
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="ValidarServicioNuevo", WrapperNamespace:="http://tempuri.org/", IsWrapped:=true)>  _
+    Partial  Public Class ValidarServicioNuevoRequest
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+    End Class
 End Namespace
