@@ -4,7 +4,7 @@ Imports System.Globalization
 Imports System.Resources
 Imports System.Threading
 Public Class FrmConexion
-    Dim a As System.Reflection.Assembly
+    Dim ensamblado As System.Reflection.Assembly
     Dim rm As ResourceManager
     Public FormPrincipal As FrmPrincipal
 
@@ -13,9 +13,9 @@ Public Class FrmConexion
         ' Llamada necesaria para el diseñador
         InitializeComponent()
         My.Application.SaveMySettingsOnExit = True
-        a = System.Reflection.Assembly.GetExecutingAssembly
+        ensamblado = System.Reflection.Assembly.GetExecutingAssembly
         rm = Nothing
-        rm = New ResourceManager("GarroVan.textos", a)
+        rm = New ResourceManager("GarroVan.textos", ensamblado)
         LblBases.Text = rm.GetString("Basesdedatos")
         LblPassword.Text = rm.GetString("Contrasena")
         LblServidor.Text = rm.GetString("Servidor")
@@ -27,11 +27,11 @@ Public Class FrmConexion
     End Sub
 
     Private Sub BtnInstancias_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnInstancias.Click
-        Dim a As New FuncionesBd
-        a.CargarInstancias(Me)
+        Dim funciones As New FuncionesBd
+        funciones.CargarInstancias(Me)
     End Sub
     Private Sub BtnGuardarCnx_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnGuardarCnx.Click
-        Dim vConnACD As String
+        Dim cadenaConexion As String
         Dim Servidor As String = CmbServidor.Text
         Dim Cadena As New SqlConnectionStringBuilder()
         Cadena.DataSource = Servidor.Trim()
@@ -44,9 +44,9 @@ Public Class FrmConexion
 
 
         End If
-        vConnACD = Cadena.ConnectionString
+        cadenaConexion = Cadena.ConnectionString
 
-        Using Con As New SqlConnection(vConnACD)
+        Using Con As New SqlConnection(cadenaConexion)
             Try
                 Con.Open()
             Catch ex As Exception
@@ -65,25 +65,25 @@ Public Class FrmConexion
             My.Settings.Contrasena = TxtPassword.Text
         End If
         My.Settings.Servidor = CmbServidor.Text
-        My.Settings.CadenaConexion = vConnACD
-        Dim e1 As New FuncionesBd
-        e1.ListarBD(Me)
+        My.Settings.CadenaConexion = cadenaConexion
+        Dim funciones As New FuncionesBd
+        funciones.ListarBD(Me)
         MsgBox(rm.GetString("mensaje4"), MsgBoxStyle.Information)
 
     End Sub
 
     Private Sub ChkListaBD_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkListaBD.SelectedIndexChanged
-        Dim a As New ListaBD
-        a.EliminarTodo()
+        Dim lista As New ListaBD
+        lista.EliminarTodo()
         Dim TotalTam As Double = 0
-        Dim f As New FuncionesBd
+        Dim funciones As New FuncionesBd
         Dim tam As Double = 0
-        For Each i As Object In ChkListaBD.CheckedItems
-            a.Agregar("", "", i.ToString)
+        For Each nombreBd As Object In ChkListaBD.CheckedItems
+            lista.Agregar("", "", nombreBd.ToString)
 
             tam = 0
 
-            tam = f.ObtenerTamañoBD(i.ToString)
+            tam = funciones.ObtenerTamañoBD(nombreBd.ToString)
             If tam <> -1 Then
                 TotalTam += tam
 
@@ -99,8 +99,8 @@ Public Class FrmConexion
     End Sub
 
     Private Sub FrmConexion_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim f1 As New FuncionesBd
-        f1.ListarBD(Me)
+        Dim funciones As New FuncionesBd
+        funciones.ListarBD(Me)
         SeleccionarBD()
         If My.Settings.Servidor <> "" Then
             CmbServidor.Text = My.Settings.Servidor
@@ -115,20 +115,20 @@ Public Class FrmConexion
         End If
     End Sub
     Public Sub SeleccionarBD()
-        Dim f1 As New ListaBD
+        Dim lista As New ListaBD
         Dim d As New DataSet
-        d = f1.DevolverDS
+        d = lista.DevolverDS
         If d.Tables("BD").Rows.Count > 0 Then
             For x As Integer = 0 To d.Tables("BD").Rows.Count - 1
-                Dim ch As Integer = 0
-                For Each a As Object In ChkListaBD.Items
-                    If d.Tables("BD").Rows(x).Item("NombreBd").ToString = a.ToString Then
+                Dim indice As Integer = 0
+                For Each elemento As Object In ChkListaBD.Items
+                    If d.Tables("BD").Rows(x).Item("NombreBd").ToString = elemento.ToString Then
                         Exit For
                     End If
-                    ch += 1
+                    indice += 1
                 Next
-                If ch < ChkListaBD.Items.Count Then
-                    ChkListaBD.SetItemChecked(ch, True)
+                If indice < ChkListaBD.Items.Count Then
+                    ChkListaBD.SetItemChecked(indice, True)
                 End If
                 ChkListaBD.Update()
             Next
@@ -151,9 +151,9 @@ Public Class FrmConexion
                 ctl.Dispose()
             End If
         Next
-        a = System.Reflection.Assembly.GetExecutingAssembly
+        ensamblado = System.Reflection.Assembly.GetExecutingAssembly
         rm = Nothing
-        rm = New ResourceManager("GarroVan.textos", a)
+        rm = New ResourceManager("GarroVan.textos", ensamblado)
         RecargarTodo()
     End Sub
     Private Sub RecargarTodo()
@@ -164,8 +164,8 @@ Public Class FrmConexion
         LblUsuario.Text = rm.GetString("Usuario")
         BtnGuardarCnx.Text = rm.GetString("Conectar")
         GrpAutentificacion.Text = rm.GetString("Autenticacion")
-        Dim f1 As New FuncionesBd
-        f1.ListarBD(Me)
+        Dim funciones As New FuncionesBd
+        funciones.ListarBD(Me)
         SeleccionarBD()
         If My.Settings.Servidor <> "" Then
             CmbServidor.Text = My.Settings.Servidor

@@ -8,7 +8,7 @@ Imports System.Resources
 Public Class FrmConfiguracion
 
     Dim tiposresp(1) As String
-    Dim a As Assembly
+    Dim ensamblado As Assembly
     Dim rm As ResourceManager
 
     Public FormPrincipal As FrmPrincipal
@@ -17,9 +17,9 @@ Public Class FrmConfiguracion
         InitializeComponent()
 
         My.Application.SaveMySettingsOnExit = True
-        a = Assembly.GetExecutingAssembly
+        ensamblado = Assembly.GetExecutingAssembly
         rm = Nothing
-        rm = New ResourceManager("GarroVan.textos", a)
+        rm = New ResourceManager("GarroVan.textos", ensamblado)
 
         tiposresp(0) = rm.GetString("tipoCompleto")
         tiposresp(1) = rm.GetString("tipoDiferencial")
@@ -487,9 +487,9 @@ Public Class FrmConfiguracion
         Next
 
 
-        a = Assembly.GetExecutingAssembly
+        ensamblado = Assembly.GetExecutingAssembly
         rm = Nothing
-        rm = New ResourceManager("GarroVan.textos", a)
+        rm = New ResourceManager("GarroVan.textos", ensamblado)
         RecargarTodo()
     End Sub
 
@@ -665,7 +665,7 @@ Public Class FrmConfiguracion
 
 
     Dim carga As Boolean = True
-    Private Sub CmbContrato_SelectedValueChanged(sender As Object, e As EventArgs) Handles Contratos.SelectionChangeCommitted
+    Private Sub Contratos_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles Contratos.SelectionChangeCommitted
         If carga = False Then
 
             Dim continuar As Boolean = True

@@ -121,7 +121,7 @@ Public Class FrmDescarga
 
         Try
 
-            Dim soloArchivoJson As Boolean
+            Dim unico As Boolean
 
             If nodo.Parent IsNot Nothing Then
                 Dim indice As Integer = nodo.Parent.Index
@@ -131,12 +131,12 @@ Public Class FrmDescarga
                     'obtiene el nombre de la carpeta en el servidor
                     'obtiene el nombre del archivo que desea descargar
                     If k = nodo.Index Then
-                        soloArchivoJson = True
+                        unico = True
                     Else
-                        soloArchivoJson = False
+                        unico = False
                     End If
 
-                    FormPrincipal.RespaldoIns.DescargarRespaldos(TreeListaDescarga.Nodes(indice).Nodes(k).Text, TreeListaDescarga.Nodes(indice).Text, soloArchivoJson)
+                    FormPrincipal.RespaldoIns.DescargarRespaldos(TreeListaDescarga.Nodes(indice).Nodes(k).Text, TreeListaDescarga.Nodes(indice).Text, unico)
                 Next
             Else
 
@@ -147,12 +147,12 @@ Public Class FrmDescarga
                     'obtiene el nombre de la carpeta en el servidor
                     'obtiene el nombre del archivo que desea descargar
                     If k = nodo.LastNode.Index Then
-                        soloArchivoJson = True
+                        unico = True
                     Else
-                        soloArchivoJson = False
+                        unico = False
                     End If
 
-                    FormPrincipal.RespaldoIns.DescargarRespaldos(TreeListaDescarga.Nodes(nodo.Index).Nodes(k).Text, TreeListaDescarga.Nodes(nodo.Index).Text, soloArchivoJson)
+                    FormPrincipal.RespaldoIns.DescargarRespaldos(TreeListaDescarga.Nodes(nodo.Index).Nodes(k).Text, TreeListaDescarga.Nodes(nodo.Index).Text, unico)
                 Next
             End If
 

@@ -16,7 +16,7 @@ Public Class Respaldo
     Public Subiendo As Boolean
     Dim WSUser As String = "6783NWgQhWr2dtLoBPcnr7Caog22QyW6bsXSzv2c0z7eMnacFQ3HZhcmYnVgs0344K7aucFXbRId1bGAFk55Cju+bI9cwmFJ"
     Dim WSPass As String = "LfAPCRh2kEpAzcEEAfAr7slhZKx7Zd4i1QBJlTEnwq5wPr6VuadHnw=="
-    Dim a As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
+    Dim ensamblado As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
     Dim rm As Resources.ResourceManager = Nothing
     Const MAX_PAQUETE As Integer = 10485760
 
@@ -24,7 +24,7 @@ Public Class Respaldo
     Dim servicio As ISrvGarroVan
     Dim UrlServicio As String
     Sub New()
-        rm = New System.Resources.ResourceManager("GarroVan.textos", a)
+        rm = New System.Resources.ResourceManager("GarroVan.textos", ensamblado)
 
         If My.Settings.UrlServicio <> "" Then
             UrlServicio = My.Settings.UrlServicio
@@ -175,7 +175,7 @@ Public Class Respaldo
         End Try
 
     End Sub
-    Public Sub ValidarVencimieto()
+    Public Sub ValidarVencimiento()
         Try
             Dim R2 As New QS.Respuesta
             Dim r3 As New ValidarServicioNuevoRequest
@@ -269,7 +269,7 @@ Public Class Respaldo
             req.IDContrato = My.Settings.IDContrato
             R = servicio.IniciarConexionNuevo(req)
 
-            ValidarVencimieto()
+            ValidarVencimiento()
 
             If R.Err = 0 Then
                 Dim MaxT As Integer = Kps * 1024
@@ -580,8 +580,8 @@ Public Class Respaldo
                             My.MySettings.Default.FechaUltRespaldo = Fechaactual.Date
                             My.MySettings.Default.Save()
 
-                            Dim FunctionesBD As New FuncionesBd
-                            TamEnMB = FunctionesBD.ObtenerTamañoBD(row("Nombrebd"))
+                            Dim funciones As New FuncionesBd
+                            TamEnMB = funciones.ObtenerTamañoBD(row("Nombrebd"))
                             Try
                                 FrmPrincipal.MostrarMensaje(rm.GetString("mensajeStatus7"))
                             Catch ex As Exception

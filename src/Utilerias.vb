@@ -201,36 +201,36 @@ Module Utilerias
     End Function
 
     Function EnviarCorreo(ByVal subj As String, ByVal cuerpo As String, ByVal prioridad As Integer, ByVal correoCli As String) As Boolean
-        Dim smptServer As String = "smtpout.secureserver.net"
+        Dim servidorSmtp As String = "smtpout.secureserver.net"
         Dim correo As String
         correo = Desencriptar("NoCDjo1iinFrOgcKpw1WnbXNlDFOn2PUghhjS5lzvWs=")
         Dim pass As String = Desencriptar("8Arem8P04SNAGRrPqdUOeg==")
         Dim ssl As Integer = 1
-        Dim SmtpMail As New MailMessage()
+        Dim mensaje As New MailMessage()
 
-        SmtpMail.From = New MailAddress(correo)
-        SmtpMail.Subject = subj
-        SmtpMail.Body = cuerpo
-        SmtpMail.To.Add(correoCli)
-        SmtpMail.IsBodyHtml = False
+        mensaje.From = New MailAddress(correo)
+        mensaje.Subject = subj
+        mensaje.Body = cuerpo
+        mensaje.To.Add(correoCli)
+        mensaje.IsBodyHtml = False
 
         Select Case prioridad
             Case 0
-                SmtpMail.Priority = MailPriority.Low
+                mensaje.Priority = MailPriority.Low
             Case 1
-                SmtpMail.Priority = MailPriority.Normal
+                mensaje.Priority = MailPriority.Normal
             Case 2
-                SmtpMail.Priority = MailPriority.High
+                mensaje.Priority = MailPriority.High
         End Select
 
-        Dim SmtpServer As New SmtpClient()
-        SmtpServer.Host = smptServer
-        SmtpServer.Credentials = New System.Net.NetworkCredential(correo, pass)
-        SmtpServer.Port = "80"
-        SmtpServer.EnableSsl = ssl
+        Dim clienteSmtp As New SmtpClient()
+        clienteSmtp.Host = servidorSmtp
+        clienteSmtp.Credentials = New System.Net.NetworkCredential(correo, pass)
+        clienteSmtp.Port = "80"
+        clienteSmtp.EnableSsl = ssl
 
         Try
-            SmtpServer.Send(SmtpMail)
+            clienteSmtp.Send(mensaje)
         Catch ex As Exception
             Return False
         End Try
@@ -294,18 +294,18 @@ Module Utilerias
         End Using
 
         Try
-            Dim respalZ As DataRow() = Nothing
+            Dim filas As DataRow() = Nothing
             Dim contenedor As New ListaBD
-            respalZ = contenedor.Buscar(NombreBd)
+            filas = contenedor.Buscar(NombreBd)
 
-            If (respalZ Is Nothing) OrElse (respalZ.Length = 0) Then
+            If (filas Is Nothing) OrElse (filas.Length = 0) Then
                 TipoRespaldo.Err = False
                 TipoRespaldo.mensaje = "F"
                 Return TipoRespaldo
             End If
 
-            If (respalZ(0).Item("FechaUltRespFull") <> "") Then
-                FechaNVO = Convert.ToDateTime(respalZ(0).Item("FechaUltRespFull"))
+            If (filas(0).Item("FechaUltRespFull") <> "") Then
+                FechaNVO = Convert.ToDateTime(filas(0).Item("FechaUltRespFull"))
             Else
                 TipoRespaldo.Err = False
                 TipoRespaldo.mensaje = "F"
@@ -315,8 +315,8 @@ Module Utilerias
 
             'Verificar si el ultimo respaldo completo fue hecho cuando ya estaba incluido en la lista de servidor
             If (String.Format("{0:dd/MM/yyyy HH:mm}", FechaNVO)) = (String.Format("{0:dd/MM/yyyy HH:mm}", FechaFin)) Then
-                If (respalZ(0).Item("FechaUltRespDiff") <> "") Then
-                    FechaNVO = Convert.ToDateTime(respalZ(0).Item("FechaUltRespDiff"))
+                If (filas(0).Item("FechaUltRespDiff") <> "") Then
+                    FechaNVO = Convert.ToDateTime(filas(0).Item("FechaUltRespDiff"))
                 Else
                     TipoRespaldo.Err = False
                     TipoRespaldo.mensaje = "D"
