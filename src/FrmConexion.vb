@@ -14,7 +14,6 @@ Public Class FrmConexion
         InitializeComponent()
         My.Application.SaveMySettingsOnExit = True
         ensamblado = System.Reflection.Assembly.GetExecutingAssembly
-        rm = Nothing
         rm = New ResourceManager("GarroVan.textos", ensamblado)
         LblBases.Text = rm.GetString("Basesdedatos")
         LblPassword.Text = rm.GetString("Contrasena")
@@ -81,8 +80,6 @@ Public Class FrmConexion
         For Each nombreBd As Object In ChkListaBD.CheckedItems
             lista.Agregar("", "", nombreBd.ToString)
 
-            tam = 0
-
             tam = funciones.ObtenerTamañoBD(nombreBd.ToString)
             If tam <> -1 Then
                 TotalTam += tam
@@ -116,8 +113,7 @@ Public Class FrmConexion
     End Sub
     Public Sub SeleccionarBD()
         Dim lista As New ListaBD
-        Dim d As New DataSet
-        d = lista.DevolverDS
+        Dim d As DataSet = lista.DevolverDS
         If d.Tables("BD").Rows.Count > 0 Then
             For x As Integer = 0 To d.Tables("BD").Rows.Count - 1
                 Dim indice As Integer = 0
@@ -152,7 +148,6 @@ Public Class FrmConexion
             End If
         Next
         ensamblado = System.Reflection.Assembly.GetExecutingAssembly
-        rm = Nothing
         rm = New ResourceManager("GarroVan.textos", ensamblado)
         RecargarTodo()
     End Sub

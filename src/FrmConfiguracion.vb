@@ -18,7 +18,6 @@ Public Class FrmConfiguracion
 
         My.Application.SaveMySettingsOnExit = True
         ensamblado = Assembly.GetExecutingAssembly
-        rm = Nothing
         rm = New ResourceManager("GarroVan.textos", ensamblado)
 
         tiposresp(0) = rm.GetString("tipoCompleto")
@@ -488,7 +487,6 @@ Public Class FrmConfiguracion
 
 
         ensamblado = Assembly.GetExecutingAssembly
-        rm = Nothing
         rm = New ResourceManager("GarroVan.textos", ensamblado)
         RecargarTodo()
     End Sub
@@ -695,7 +693,7 @@ Public Class FrmConfiguracion
 
 
     Private Sub TrackBar1_Scroll(sender As System.Object, e As System.EventArgs) Handles TrackBar1.Scroll
-        TxtKbps.Text = CInt(TrackBar1.Value)
+        TxtKbps.Text = TrackBar1.Value
     End Sub
 
     Private Sub TextBox1_TextChanged(sender As Object, e As EventArgs)

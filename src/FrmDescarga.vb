@@ -35,7 +35,6 @@ Public Class FrmDescarga
         My.Application.SaveMySettingsOnExit = True
         ensamblado = Assembly.GetExecutingAssembly
 
-        rm = Nothing
         ' Button texts come from the embedded textos resources for the current UI culture and
         ' replace the designer texts.
         rm = New ResourceManager("GarroVan.textos", ensamblado)
@@ -107,7 +106,7 @@ Public Class FrmDescarga
 
         Dim del As New DescargarDelegada(AddressOf Me.Descargar)
         ' The handler returns at once; the download runs on its own.
-        Dim iarRes As IAsyncResult = del.BeginInvoke(nodoSeleccionado, Nothing, Nothing)
+        del.BeginInvoke(nodoSeleccionado, Nothing, Nothing)
 
 
     End Sub
@@ -215,7 +214,6 @@ Public Class FrmDescarga
         Next
 
         ensamblado = Assembly.GetExecutingAssembly
-        rm = Nothing
         rm = New ResourceManager("GarroVan.textos", ensamblado)
         InitializeComponent()
         BtnListar.Text = rm.GetString("RespaldosAlm")

@@ -83,7 +83,7 @@ Public Class FrmPrincipal
     Public Sub Respaldar(ByVal RespaldarAhora As Boolean)
 
         Dim ManBD As New ListaBD
-        Dim ds As New DataSet
+        Dim ds As DataSet
         Dim hora As String
         Dim horadefinida As String = ""
         Dim tipoResp As String = "F"
@@ -127,9 +127,7 @@ Public Class FrmPrincipal
                         limite = My.Settings.TamTotal
                     End If
 
-                    Dim res As New Respuesta
-                    res.Err = False
-                    res = RespaldoIns.ValidarServicioUsuario(limite)
+                    Dim res As Respuesta = RespaldoIns.ValidarServicioUsuario(limite)
 
                     If res.Err Then
                         MostrarMensaje("Problema al validar el plan de usuario :" & res.mensaje)
@@ -186,7 +184,6 @@ Public Class FrmPrincipal
                             My.Settings.Save()
 
                             Dim tam As Double
-                            Dim db As New FuncionesBd
 
                             tam = (New System.IO.FileInfo(RespaldoIns.NombreRespaldo).Length / 1024 / 1024)
 
@@ -309,7 +306,7 @@ Public Class FrmPrincipal
     Public Function RespaldarF(ByVal RespaldarAhora As Boolean, ByVal i As Integer)
 
         Dim ManBD As New ListaBD
-        Dim ds As New DataSet
+        Dim ds As DataSet
         Dim hora As String
         Dim horadefinida As String = ""
         Dim tipoResp As String = "F"
@@ -354,9 +351,7 @@ Public Class FrmPrincipal
                     End If
 
 
-                    Dim res As New Respuesta
-                    res.Err = False
-                    res = RespaldoIns.ValidarServicioUsuario(limite)
+                    Dim res As Respuesta = RespaldoIns.ValidarServicioUsuario(limite)
 
                     If res.Err Then
                         MostrarMensaje("Se supero el maximo de mb bases de datos :" & res.mensaje)
@@ -790,7 +785,6 @@ Public Class FrmPrincipal
             End If
         Next
         ensamblado = System.Reflection.Assembly.GetExecutingAssembly
-        rm = Nothing
         rm = New Resources.ResourceManager("GarroVan.textos", ensamblado)
 
         RecargarTodo()
@@ -800,7 +794,6 @@ Public Class FrmPrincipal
     Private Sub RecargarTodo()
         InitializeComponent()
         If notifyIconBRABETIA IsNot Nothing Then notifyIconBRABETIA.Dispose()
-        notifyIconBRABETIA = Nothing
         notifyIconBRABETIA = New NotifyIcon
         notifyIconBRABETIA.Text = "GarroVan"
         notifyIconBRABETIA.Icon = New Icon(RutaIcono)
@@ -894,13 +887,9 @@ Public Class FrmPrincipal
 
     Public Sub pendientes()
 
-        Dim ds As New DataSet
         Dim man As New Pendientes
 
-        ds = man.DevolverDS
-
-        Dim j As Integer
-        j = 0
+        Dim ds As DataSet = man.DevolverDS
 
         RespaldoIns.Subiendo = True
 
@@ -929,8 +918,6 @@ Public Class FrmPrincipal
                 res.SubirRespaldo(row.Item("Ruta"), row.Item("TamOriginal"), True)
 
             End If
-
-            j += j
 
         Next
 

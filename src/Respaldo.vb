@@ -44,7 +44,6 @@ Public Class Respaldo
         R2.Err = False
         Fecharesp = System.DateTime.Now.ToString("yyyyMMdd HH:mm:ss")
         Dim NomRespaldo As String = NomBD & "-" & String.Format("{0:yyyyMMdd Hmm}", System.DateTime.Now)
-        My.Application.Info.DirectoryPath.ToString()
         Dim Sql As String
         If (TipoRespaldo = "F") Then
             NomRespaldo &= "-F.bak"
@@ -177,10 +176,7 @@ Public Class Respaldo
     End Sub
     Public Sub ValidarVencimiento()
         Try
-            Dim R2 As New QS.Respuesta
-            Dim r3 As New ValidarServicioNuevoRequest
-
-            R2 = servicio.ValidarServicioNuevo(r3)
+            Dim R2 As QS.Respuesta = servicio.ValidarServicioNuevo(New ValidarServicioNuevoRequest)
             Dim Tipo As String = ""
             Select Case R2.Err
                 Case 3
@@ -348,7 +344,6 @@ Public Class Respaldo
         Dim R As New QS.Respuesta
         Dim R2 As New Respuesta
         R2.Err = False
-        Dim TransaccionesSuccess As New List(Of Integer)
         Dim t1, t2 As DateTime
         Dim ts As TimeSpan
         Dim archBin As Byte() = New [Byte](1023999) {}
@@ -422,7 +417,6 @@ Public Class Respaldo
         p.Contraseña = Encriptar(My.MySettings.Default.PassQS)
         p.NomBD = NomBD
         p.Nombre = Nombre
-        Dim AR As New ArchivoRemoto
         Try
             GuardarArchivoRemoto(servicio.Descargar(p))
             LlamarRestaurar(My.Settings.RutaRespaldo & "\" & p.Nombre, p.NomBD, unico)
@@ -457,7 +451,7 @@ Public Class Respaldo
                     R2.Err = servicio.ValidarPlanClienteNuevo(My.MySettings.Default.UsuarioQS, Encriptar(My.MySettings.Default.PassQS), getMacAddress, My.MySettings.Default.IDContrato, tam)
                 Else
                     R2.Err = True
-                    Dim cs2 As DataSet = ObtenerContratos(My.Settings.UsuarioQS, My.Settings.PassQS)
+                    ObtenerContratos(My.Settings.UsuarioQS, My.Settings.PassQS)
                     MsgBox(rm.GetString("SinContrato"), vbExclamation, rm.GetString("Aceptar"))
                     R2.mensaje = rm.GetString("SinContrato")
                 End If
@@ -477,7 +471,6 @@ Public Class Respaldo
     End Function
 
     Private Sub PruebaStress()
-        Dim LisH As New List(Of Thread)
         Try
             For i = 0 To 1000
                 Dim hilo As New Thread(Sub() RespaldarF(True, i))
@@ -492,7 +485,7 @@ Public Class Respaldo
 
         Try
             Dim bd As New ListaBD
-            Dim dst As New DataSet
+            Dim dst As DataSet
             Dim Fechatemp, Fechaactual As Date
             Dim HAuto As String = ""
             Dim HResp As String
@@ -522,22 +515,20 @@ Public Class Respaldo
                     HAuto = My.MySettings.Default.HDomingo
                     tipoDia = My.Settings.Domingo
             End Select
-            HResp = CDate(Date.Now).ToString("HH:mm")
+            HResp = Date.Now.ToString("HH:mm")
             If (Not My.MySettings.Default.UsuarioQS.ToString() = "" And Not My.MySettings.Default.PassQS.ToString() = "") Then
                 If HResp >= HAuto Or RespaldarAhora Then
                     Dim TamAPRespaldar As Double
                     If Not My.MySettings.Default.TamTotal.ToString() = "" Then
                         TamAPRespaldar = My.MySettings.Default.TamTotal
                     End If
-                    Dim R As New Respuesta
-                    R.Err = False
-                    R = ValidarServicioUsuario(TamAPRespaldar)
+                    Dim R As Respuesta = ValidarServicioUsuario(TamAPRespaldar)
                     If R.Err Then
                         FrmPrincipal.MostrarMensaje("Se supero el maximo de mb bases de datos :" & R.mensaje)
                         Subiendo = False
                         Exit Function
                     End If
-                    Fechaactual = CDate(DateTime.Now)
+                    Fechaactual = DateTime.Now
                     If My.MySettings.Default.FechaUltRespaldo = "" Then
                         Fechatemp = Fechaactual.AddDays(-1)
                     Else

@@ -2,7 +2,6 @@ Imports System.IO
 Imports System.Net.Mail
 Imports System.Security.Cryptography
 Imports System.Text
-Imports GarroVan.Respaldo
 
 Module Utilerias
     Const ClaveEncripta = "ir9ajuO4oA2CGGNLmXO9aw=="
@@ -143,12 +142,6 @@ Module Utilerias
             Loop
             ' Close the output file.
             crypto_stream.Close()
-
-            ' Close the input file.
-            in_fs.Close()
-
-            ' Close the output file.
-            out_fs.Close()
         Finally
             in_fs.Close()
             out_fs.Close()
@@ -226,7 +219,7 @@ Module Utilerias
         Dim clienteSmtp As New SmtpClient()
         clienteSmtp.Host = servidorSmtp
         clienteSmtp.Credentials = New System.Net.NetworkCredential(correo, pass)
-        clienteSmtp.Port = "80"
+        clienteSmtp.Port = 80
         clienteSmtp.EnableSsl = ssl
 
         Try
