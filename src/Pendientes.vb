@@ -90,7 +90,7 @@ Public Class Pendientes
             End If
 
             ' The whole queue is rewritten after every call, even when nothing was added.
-            dsPendientes.WriteXml(My.Application.Info.DirectoryPath & "\Pendientes.xml")
+            dsPendientes.WriteXml(ArchCfg)
 
             Ocupado = False
 
@@ -126,7 +126,7 @@ Public Class Pendientes
             End If
 
             ' The file is rewritten so removed entries do not come back on the next start.
-            dsPendientes.WriteXml(My.Application.Info.DirectoryPath & "\Pendientes.xml")
+            dsPendientes.WriteXml(ArchCfg)
 
             Ocupado = False
 

@@ -679,10 +679,10 @@ Public Class Respaldo
     Private Sub CrearServicio()
 
         Dim wcfB As New NetTcpBinding
-        wcfB.MaxBufferPoolSize = 10485760
+        wcfB.MaxBufferPoolSize = MAX_PAQUETE
         wcfB.MaxBufferSize = MAX_PAQUETE
         wcfB.MaxConnections = 10
-        wcfB.MaxReceivedMessageSize = 10485760
+        wcfB.MaxReceivedMessageSize = MAX_PAQUETE
         wcfB.ReaderQuotas = Xml.XmlDictionaryReaderQuotas.Max
         wcfB.PortSharingEnabled = False
         wcfB.TransactionFlow = False
