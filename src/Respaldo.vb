@@ -270,7 +270,7 @@ Public Class Respaldo
             If R.Err = 0 Then
                 Dim MaxT As Integer = Kps * 1024
                 Dim BytesEnviados As Integer = Kps * 1024
-                Dim archBin As Byte() = New [Byte](BytesEnviados - 1) {}
+                Dim archBin As Byte() = New Byte(BytesEnviados - 1) {}
                 fs = File.OpenRead(NombreDes)
                 NoPaq = R.NoPaq
                 fs.Seek(NoPaq, SeekOrigin.Begin)
@@ -346,7 +346,7 @@ Public Class Respaldo
         R2.Err = False
         Dim t1, t2 As DateTime
         Dim ts As TimeSpan
-        Dim archBin As Byte() = New [Byte](1023999) {}
+        Dim archBin As Byte() = New Byte(1023999) {}
         Dim maxT As Integer
         Try
             t1 = DateTime.Now
